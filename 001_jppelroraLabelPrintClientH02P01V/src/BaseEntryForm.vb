@@ -395,7 +395,7 @@ Public Class BaseEntryForm
         Catch ex As Exception
             ' An exception is logged and False is returned. msg keeps whatever was set before the
             ' exception.
-            Z01I01V01.Utility.WriteErrLog.WriteErrLog(ex, False)
+            Z01I01V01.Utility.WriteErrLog.Write(ex, False)
         End Try
 
         Return result

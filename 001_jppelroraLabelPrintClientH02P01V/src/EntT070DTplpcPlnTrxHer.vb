@@ -1061,7 +1061,7 @@ Public Class EntT070DTplpcPlnTrxHer
 
             Catch ex As Exception
                 'エラーログの書き込み
-                Utility.WriteErrLog.WriteErrLog(ex, False)
+                Utility.WriteErrLog.Write(ex, False)
                 '書込みエラーが発生した場合でも，運賃計算結果の書込み処理は続行する
             End Try
         Next

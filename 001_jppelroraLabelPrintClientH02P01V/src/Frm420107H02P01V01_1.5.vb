@@ -443,7 +443,7 @@ Partial Public Class Frm420107H02P01V01_1
         Try
             CalculateUnchin()
         Catch ex As Exception
-            Call WriteErrLog.WriteErrLog(ex)
+            Call WriteErrLog.Write(ex)
         Finally
             Me.Cursor = Cursors.Default
         End Try

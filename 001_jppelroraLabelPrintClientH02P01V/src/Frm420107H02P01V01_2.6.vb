@@ -345,7 +345,7 @@ Partial Public Class Frm420107H02P01V01_2
         Try
             CalculateUnchin()
         Catch ex As Exception
-            Utility.WriteErrLog.WriteErrLog(ex)
+            Utility.WriteErrLog.Write(ex)
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -2,7 +2,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01
 Imports Byd.Connection
 
 Partial Public Class Frm420107H02P01V01_3
-    Inherits jp.pelrora.LabelPrintClient.Z02I01V01.BaseEntryForm
+    Inherits BaseEntryForm
 
     ''' <summary>依頼顧客マスタ帳票出力(郵便物)ボタン押下</summary>
     Private Sub btnGoirai_kokyaku_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -385,7 +385,7 @@ Partial Public Class Frm420107H02P01V01_3
         Try
             CalculateUnchin()
         Catch ex As Exception
-            Z01I01V01.Utility.WriteErrLog.WriteErrLog(ex)
+            Z01I01V01.Utility.WriteErrLog.Write(ex)
             Return
         Finally
             Me.Cursor = Cursors.Default

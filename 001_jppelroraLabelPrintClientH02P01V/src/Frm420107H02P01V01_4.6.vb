@@ -398,7 +398,7 @@ Partial Public Class Frm420107H02P01V01_4
         Try
             CalculateUnchin()
         Catch ex As Exception
-            WriteErrLog.WriteErrLog(ex)
+            WriteErrLog.Write(ex)
         Finally
             Me.Cursor = Cursors.Default
         End Try

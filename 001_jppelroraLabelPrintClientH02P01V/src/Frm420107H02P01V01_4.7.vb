@@ -8,7 +8,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility.Rules
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 
 Partial Public Class Frm420107H02P01V01_4
-    Inherits Z01I01V01.BaseEntryForm
+    Inherits BaseEntryForm
     Implements IEntryForm
 
     '▼変数定義

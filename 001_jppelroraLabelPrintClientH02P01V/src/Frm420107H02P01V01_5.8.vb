@@ -51,7 +51,7 @@ Partial Public Class Frm420107H02P01V01_5
         Try
             CalculateUnchin()
         Catch ex As System.Exception
-            WriteErrLog.WriteErrLog(ex)
+            WriteErrLog.Write(ex)
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -246,7 +246,7 @@ Partial Public Class Frm420107H02P01V01_6
             CalculateUnchin()
 
         Catch ex As Exception
-            WriteErrLog.WriteErrLog(ex)
+            WriteErrLog.Write(ex)
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -336,7 +336,7 @@ Partial Public Class ServiceBase
                                         "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                     Else
-                        WriteTraceLog.WriteTraceLog("論理矛盾", "支店連携可否区分が取得できませんでした。")
+                        WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
                         MessageBox.Show(MessageManger.GetMessage("E0742019048", _
                                         New String() {}), _
                                         "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -344,7 +344,7 @@ Partial Public Class ServiceBase
                         Return False
                     End If
                 Case Else
-                    WriteTraceLog.WriteTraceLog("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
+                    WriteTraceLog.Write("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
                     MessageBox.Show(MessageManger.GetMessage("E0742019048", _
                                     New String() {}), _
                                     "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -369,7 +369,7 @@ Partial Public Class ServiceBase
         Catch ex As Exception
             ' Any exception during the save is logged and shown, the transaction is rolled
             ' back, and False is returned.
-            WriteErrLog.WriteErrLog(ex, False)
+            WriteErrLog.Write(ex, False)
             MessageBox.Show(MessageManger.GetMessage("E0742019013", _
                                                      New String() {"発送予定入力データ"}), _
                             "情報", MessageBoxButtons.OK, MessageBoxIcon.Error)

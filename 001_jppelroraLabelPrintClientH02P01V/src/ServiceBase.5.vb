@@ -349,7 +349,7 @@ Partial Public Class ServiceBase
                     Else
                         ' A missing member row is logged as a logic inconsistency, then the
                         ' save is rolled back like a failed lookup.
-                        WriteTraceLog.WriteTraceLog("論理矛盾", "支店連携可否区分が取得できませんでした。")
+                        WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
                         MessageBox.Show(MessageManger.GetMessage("E0742019048"), "エラー",
                                         MessageBoxButtons.OK, MessageBoxIcon.Error)
                         dao.Rollback()
@@ -357,7 +357,7 @@ Partial Public Class ServiceBase
                     End If
 
                 Case Else
-                    WriteTraceLog.WriteTraceLog("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
+                    WriteTraceLog.Write("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
                     MessageBox.Show(MessageManger.GetMessage("E0742019048"), "エラー",
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
                     dao.Rollback()
@@ -373,7 +373,7 @@ Partial Public Class ServiceBase
         Catch ex As Exception
             ' Any exception, including a failed insert or JIS lookup, is logged, shown as
             ' E0742019013, rolled back and returned as False.
-            WriteErrLog.WriteErrLog(ex, False)
+            WriteErrLog.Write(ex, False)
             MessageBox.Show(MessageManger.GetMessage("E0742019013", "発送予定入力データ"), "情報",
                          MessageBoxButtons.OK, MessageBoxIcon.Error)
             dao.Rollback()

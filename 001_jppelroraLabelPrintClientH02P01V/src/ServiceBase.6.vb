@@ -275,7 +275,7 @@ Partial Public Class ServiceBase
                                        "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                     Else
-                        WriteTraceLog.WriteTraceLog("論理矛盾", "支店連携可否区分が取得できませんでした。")
+                        WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
                         MessageBox.Show(MessageManger.GetMessage("E0742019048"), _
                                    "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         dAccess.Rollback()
@@ -283,7 +283,7 @@ Partial Public Class ServiceBase
                     End If
 
                 Case Else
-                    WriteTraceLog.WriteTraceLog("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
+                    WriteTraceLog.Write("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
                     MessageBox.Show(MessageManger.GetMessage("E0742019048"), _
                                     "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     dAccess.Rollback()
@@ -299,7 +299,7 @@ Partial Public Class ServiceBase
         Catch ex As Exception
             ' Any exception in the loop or the lookups is logged and shown, then rolled back,
             ' and False is returned. Nothing is rethrown to the caller.
-            WriteErrLog.WriteErrLog(ex, False)
+            WriteErrLog.Write(ex, False)
             MessageBox.Show(MessageManger.GetMessage("E0742019013", "発送予定入力データ"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Error)
             'ロールバック
             dAccess.Rollback()

@@ -660,13 +660,13 @@ Partial Public Class ServiceBase
                                                            Windows.Forms.MessageBoxIcon.Error)
                     End Select
                 Else
-                    WriteTraceLog.WriteTraceLog("論理矛盾", "支店連携可否区分が取得できませんでした。")
+                    WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
                     Return "1"
                 End If
 
             ' An unknown input type is logged and treated as "1".
             Case Else
-                WriteTraceLog.WriteTraceLog("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
+                WriteTraceLog.Write("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
                 Return "1"
         End Select
 

@@ -102,14 +102,14 @@ Public Class Sub420107H02P01V01
                     End If
 
                 Else
-                    Utility.WriteTraceLog.WriteTraceLog("論理矛盾", "支店連携可否区分が取得できませんでした。")
+                    Utility.WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
                     ' A missing member link row throws, unlike a lookup failure, which only shows
                     ' a message.
                     Throw New ApplicationException("支店連携可否区分が取得できませんでした。")
                     '取得できない場合はエラーを返す
                 End If
             Case Else
-                Utility.WriteTraceLog.WriteTraceLog("論理矛盾",
+                Utility.WriteTraceLog.Write("論理矛盾",
                                                          "T070DpcPlnTrxHerData.Head.input_kbn（画面の種別）が存在しません。")
                 Throw New ApplicationException("入力種別が決定されていません。")
                 '取得できない場合はエラーを返す

@@ -300,12 +300,12 @@ Public Class ucl420107H02P01V01_Value_03
                     End If
                 Else
                     ' 支店連携区分なしを明示的にログに残す
-                    WriteTraceLog.WriteTraceLog("論理矛盾", "支店連携可否区分が取得できませんでした。")
+                    WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
                     RetDaibiki = "1"
                 End If
             Case Else
                 ' 想定外
-                WriteTraceLog.WriteTraceLog("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
+                WriteTraceLog.Write("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
                 RetDaibiki = "1"
         End Select
         ' 送金区分　関連項目

@@ -141,11 +141,11 @@ Public Class ucl420107H02P01V01_Value_07_02
                         MessageBox.Show(MessageManger.GetMessage("E0742019048"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
                 Else
-                    WriteTraceLog.WriteTraceLog("論理矛盾", "支店連携可否区分が取得できませんでした。")
+                    WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
                     syoki_daibiki_kbn = "1"
                 End If
             Case Else
-                WriteTraceLog.WriteTraceLog("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
+                WriteTraceLog.Write("論理矛盾", "argData.Head.input_kbn（画面の種別）が存在しません。")
                 syoki_daibiki_kbn = "1"
         End Select
 

@@ -97,9 +97,7 @@ Public Class ZipUtility
             s.Password = password
             Dim theEntry As ZipEntry = s.GetNextEntry()
             If theEntry IsNot Nothing Then
-                ' New Byte(n) has n + 1 elements. A 10-byte entry therefore gives an 11-byte
-                ' array whose last byte stays 0.
-                Dim data As Byte() = New [Byte](CInt(s.Length)) {}
+                Dim data As Byte() = New [Byte](CInt(s.Length) - 1) {}
                 s.Read(data, 0, CInt(s.Length))
                 unziped = New MemoryStream(data)
             End If

@@ -319,7 +319,7 @@ Namespace Configuration
                     result = True
                 End Using
             Catch ex As Exception
-                Utility.WriteErrLog.i(ex, False)
+                Utility.WriteErrLog.Write(ex, False)
             End Try
 
             '最後にファイルの削除を試みる
@@ -331,7 +331,7 @@ Namespace Configuration
                         Exit For
                     Catch ex As Exception
                         If i = DELETE_RETRY_CNT - 1 Then
-                            Utility.WriteErrLog.i(ex, False)
+                            Utility.WriteErrLog.Write(ex, False)
                         Else
                             System.Threading.Thread.Sleep(100)
                         End If
@@ -710,7 +710,7 @@ Namespace Configuration
                 Next
 
             Catch ex As Exception
-                Utility.WriteErrLog.i(ex)
+                Utility.WriteErrLog.Write(ex)
 
                 MsgBox((ex.GetType.FullName & vbCrLf & ex.Message), MsgBoxStyle.Exclamation)
                 Return

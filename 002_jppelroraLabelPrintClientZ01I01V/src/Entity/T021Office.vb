@@ -73,7 +73,7 @@ Namespace Entity
                 Catch ex As Exception
                     ' Errors are logged and swallowed here, so callers cannot tell a failed query
                     ' from a name with no match.
-                    WriteErrLog.i(ex, False)
+                    WriteErrLog.Write(ex, False)
                     Exit Try
                 Finally
                     Query.Close()
@@ -346,7 +346,7 @@ Namespace Entity
                     ' what is returned.
                     Query.Fill(returnTable)
                 Catch ex As Exception
-                    WriteErrLog.i(ex)
+                    WriteErrLog.Write(ex)
                     Exit Try
                 Finally
                     Query.Close()

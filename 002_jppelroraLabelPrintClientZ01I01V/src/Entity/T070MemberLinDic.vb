@@ -37,10 +37,10 @@ Public Class T070MemberLinDic
             If Not PstmData Is Nothing Then
                 PstmData.Dispose()
             End If
-            Utility.WriteErrLog.i(ex, False)
+            Utility.WriteErrLog.Write(ex, False)
             ' The SQL text is logged as a separate entry after the exception, so the log shows
             ' which statement failed.
-            Utility.WriteErrLog.i(New ApplicationException("SQL:" & sqlStr.ToString), False)
+            Utility.WriteErrLog.Write(New ApplicationException("SQL:" & sqlStr.ToString), False)
             Throw ex
         End Try
 

@@ -122,7 +122,7 @@ Namespace Entity
                 ' Codes may carry padding, so both sides are trimmed before comparing. The Access
                 ' branch trims only trailing spaces, so codes differing in leading spaces do not
                 ' join there.
-                If SystemContext.SysInfo.SQLType = SQLKIND.ACCESS Then
+                If SystemContext.SysInfo.SQLType = SystemContext.SqlType.Mdb Then
                     '外部結合は"on"を入れる必要がある
                     'ver306 Val関数判定のカラム制限付きの外部結合に対応
                     sb.Append(" left join T070DefLdgShtMst rep on (rtrim(label.comprint_no) = rtrim(rep.comprint_no))")
@@ -134,7 +134,7 @@ Namespace Entity
                 End If
                 sb.Append(" where ")
                 'ver306 ModifiedBegin 日付範囲の評価方法を修正
-                If SystemContext.SysInfo.SQLType = SQLKIND.ACCESS Then
+                If SystemContext.SysInfo.SQLType = SystemContext.SqlType.Mdb Then
                     ' Today is passed as an 8-digit yyyyMMdd string. The format is fixed-width and
                     ' starts with the year, so text order equals date order, and BETWEEN includes
                     ' both the first and the last valid day. The columns must hold the same
@@ -168,7 +168,7 @@ Namespace Entity
 
             Catch ex As Exception
                 ' Errors are logged and rethrown, so callers never receive a partial table.
-                WriteErrLog.i(ex)
+                WriteErrLog.Write(ex)
                 Throw ex
             Finally
             End Try
@@ -211,7 +211,7 @@ Namespace Entity
                 sb.AppendLine(" ) AS LABEL  ")
                 '外部結合は"on"を入れる必要がある
                 'ver306 Val関数判定のカラム制限付きの外部結合に対応
-                If SystemContext.SysInfo.SQLType = SQLKIND.ACCESS Then
+                If SystemContext.SysInfo.SQLType = SystemContext.SqlType.Mdb Then
                     sb.AppendLine(" ON rtrim(RPT.comprint_no) = rtrim(LABEL.comprint_no)       ")
                 Else
                     sb.AppendLine(" ON trim(RPT.comprint_no) = trim(LABEL.comprint_no)       ")
@@ -231,7 +231,7 @@ Namespace Entity
                 Return dt
 
             Catch ex As Exception
-                WriteErrLog.i(ex)
+                WriteErrLog.Write(ex)
                 Throw ex
             Finally
             End Try
@@ -332,7 +332,7 @@ Namespace Entity
                         If BizCommon.GetDaibikiKbnStandard(argData, mMyDpcemstbl, dtLblPrtCst, Biz32Bukken, BizCommon.GETKIND.BIZ32) Then
                             '別納顧客判定
                             If dtLblPrtCst.Rows(0)("fpd_LblPrtMemberPytMtdCod").ToString = "1" Then
-                                WriteTraceLog.k("T070PrtLblCnfMst＃SelectPrintNoDropDownItems", "別納顧客判定")
+                                WriteTraceLog.Write("T070PrtLblCnfMst＃SelectPrintNoDropDownItems", "別納顧客判定")
                                 '受captro取替指定区分に「１」を設定
                                 rowCatpro.uketen_hikae_shitei_kbn = "1"
                             End If
@@ -349,7 +349,7 @@ Namespace Entity
                         If BizCommon.GetDaibikiKbnSyukka(argData, mMyDpcemstbl, dtLblPrtCst, Biz32Bukken, BizCommon.GETKIND.BIZ32) Then
                             '別納顧客判定
                             If dtLblPrtCst.Rows(0)("fpd_LblPrtMemberPytMtdCod").ToString = "1" Then
-                                WriteTraceLog.k("T070PrtLblCnfMst＃SelectPrintNoDropDownItems", "別納顧客判定")
+                                WriteTraceLog.Write("T070PrtLblCnfMst＃SelectPrintNoDropDownItems", "別納顧客判定")
                                 '受captro取替指定区分に１を設定
                                 rowCatpro.uketen_hikae_shitei_kbn = "1"
                             End If
@@ -378,7 +378,7 @@ Namespace Entity
                                     If BizCommon.GetDaibikiKbnShitenCyokusetsu(argData, mMyDpcemstbl, dtLblPrtCst, dtFullDptCg, Biz32Bukken, BizCommon.GETKIND.BIZ32) Then
                                         '別納顧客判定
                                         If dtLblPrtCst.Rows(0)("fpd_LblPrtMemberPytMtdCod").ToString = "1" Then
-                                            WriteTraceLog.k("T070PrtLblCnfMst＃SelectPrintNoDropDownItems", "別納顧客判定")
+                                            WriteTraceLog.Write("T070PrtLblCnfMst＃SelectPrintNoDropDownItems", "別納顧客判定")
                                             '受captro取替指定区分に１を設定
                                             rowCatpro.uketen_hikae_shitei_kbn = "1"
                                         End If
@@ -397,7 +397,7 @@ Namespace Entity
                                     If BizCommon.GetDaibikiKbnZenkoku(argData, mMyDpcemstbl, dtLblPrtCst, dtFullDptCg, dtAllBsh, Biz32Bukken, BizCommon.GETKIND.BIZ32) Then
                                         '別納顧客判定
                                         If dtLblPrtCst.Rows(0)("fpd_LblPrtMemberPytMtdCod").ToString = "1" Then
-                                            WriteTraceLog.k("T070PrtLblCnfMst＃SelectPrintNoDropDownItems", "別納顧客判定")
+                                            WriteTraceLog.Write("T070PrtLblCnfMst＃SelectPrintNoDropDownItems", "別納顧客判定")
                                             '受captro取替指定区分に１を設定
                                             rowCatpro.uketen_hikae_shitei_kbn = "1"
                                         End If
@@ -411,11 +411,11 @@ Namespace Entity
                                         If dtAllBsh.Rows.Count > 0 Then
                                             rcv_post_cod = dtAllBsh.Rows(0)("InChrgCorCod").ToString
                                             rcv_oth_bsh_cod = dtAllBsh.Rows(0)("InChrgOBsCod").ToString
-                                            WriteTraceLog.k("支店連携(幹事店):", "作業店所コード取得可（郵便番号より取得）＝" & rcv_post_cod & "," & rcv_oth_bsh_cod)
+                                            WriteTraceLog.Write("支店連携(幹事店):", "作業店所コード取得可（郵便番号より取得）＝" & rcv_post_cod & "," & rcv_oth_bsh_cod)
                                         Else
                                             rcv_post_cod = ""
                                             rcv_oth_bsh_cod = ""
-                                            WriteTraceLog.k("支店連携(幹事店):", "作業店所コード取得不可（郵便番号より取得不可）")
+                                            WriteTraceLog.Write("支店連携(幹事店):", "作業店所コード取得不可（郵便番号より取得不可）")
                                         End If
 
                                     End If
@@ -435,7 +435,7 @@ Namespace Entity
                     Case "1", "3", "5", "7"
                         Dim dtNyuryokuPatten As DataTable = T030CliPreGrantPoMst.SelectRecordData(rep_ent_cod, rep_bes_cod, rep_dep001_cod, rep_dep002_cod, "00", rcv_post_cod, rcv_oth_bsh_cod)  '集荷入力パタンマスタから取得したデータ
                         If dtNyuryokuPatten IsNot Nothing AndAlso dtNyuryokuPatten.Rows.Count > 0 Then
-                            WriteTraceLog.k("T070PrtLblCnfMst＃集荷入力パタン：", dtNyuryokuPatten.Rows(0)("PckPkgIptPtnCod").ToString)
+                            WriteTraceLog.Write("T070PrtLblCnfMst＃集荷入力パタン：", dtNyuryokuPatten.Rows(0)("PckPkgIptPtnCod").ToString)
 
                             '集荷入力パタン-1(誤謬回避入力なし)を除く
 
@@ -446,7 +446,7 @@ Namespace Entity
                             End If
                             '-------
                         Else
-                            WriteTraceLog.k("T070PrtLblCnfMst＃集荷入力パタン：", "－")
+                            WriteTraceLog.Write("T070PrtLblCnfMst＃集荷入力パタン：", "－")
                             '「く」該当する「郵便振込印刷指定マスタ」レコードがない⇒ 「受け取取り替え指定無し」
                             rowCatpro.uketen_hikae_shitei_kbn = "1"
                         End If
@@ -580,7 +580,7 @@ Namespace Entity
                 sb.AppendLine(" T070PrtLblCnfMst AS label ")
                 '外部結合は"on"を入れる必要がある
                 'ver306 Val関数判定のカラム制限付きの外部結合に対応
-                If SystemContext.SysInfo.SQLType = SQLKIND.ACCESS Then
+                If SystemContext.SysInfo.SQLType = SystemContext.SqlType.Mdb Then
                     sb.AppendLine(" LEFT JOIN T070DefLdgShtMst rep on (rtrim(label.comprint_no) = rtrim(rep.comprint_no))")
                 Else
                     sb.AppendLine(" LEFT JOIN T070DefLdgShtMst rep on (trim(label.comprint_no) = trim(rep.comprint_no))")
@@ -588,7 +588,7 @@ Namespace Entity
                 '</ver306>
                 sb.AppendLine(" WHERE ")
                 'ver306 ModifiedBegin 日付範囲の評価方法を修正
-                If SystemContext.SysInfo.SQLType = SQLKIND.ACCESS Then
+                If SystemContext.SysInfo.SQLType = SystemContext.SqlType.Mdb Then
                     sb.AppendLine(SqlHelper.GetSqlCharForString(Date.Now.ToString("yyyyMMdd")) & " between label.RcdAplSttYmd and label.RcdAplTmtYmd ")
                 Else
                     sb.AppendLine(SqlHelper.GetSqlCharForString(Date.Now.ToString("yyyyMMdd")) & SqlHelper.ConvertSqlBetween("label.RcdAplSttYmd", "label.RcdAplTmtYmd"))
@@ -741,7 +741,7 @@ Namespace Entity
                 sb.AppendLine(", label.comprint_eda_no")
                 ' The full SQL goes to the trace log, so the conditions chosen for a shipment can
                 ' be read back there.
-                WriteTraceLog.k("印刷ラベル設定SQL", sb.ToString)
+                WriteTraceLog.Write("印刷ラベル設定SQL", sb.ToString)
                 dt = New DataTable()
                 Using command As PreparedQuery = DataAccess.GetInstance().CreatePreparedQuery(sb.ToString())
                     Try
@@ -754,7 +754,7 @@ Namespace Entity
                 Return dt
 
             Catch ex As Exception
-                WriteErrLog.i(ex)
+                WriteErrLog.Write(ex)
                 Throw ex
             Finally
             End Try
@@ -799,7 +799,7 @@ Namespace Entity
             sb.Append(", rep.report_type_nm")
             sb.Append(" from ")
             sb.Append(" T070PrtLblCnfMst label ")
-            If SystemContext.SysInfo.SQLType = SQLKIND.ACCESS Then
+            If SystemContext.SysInfo.SQLType = SystemContext.SqlType.Mdb Then
                 '外部結合は"on"を入れる必要がある
                 'ver306 Val関数判定のカラム制限付きの外部結合に対応
                 sb.Append(" left join T070DefLdgShtMst rep on (rtrim(label.comprint_no) = rtrim(rep.comprint_no))")

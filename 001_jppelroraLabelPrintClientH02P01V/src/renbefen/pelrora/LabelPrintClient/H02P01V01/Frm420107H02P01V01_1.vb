@@ -1,16 +1,16 @@
 Imports jp.pelrora.LabelPrintClient.H02P01V01
-Imports renbefen.pelrora.LabelPrintClient.Z01I01V01.Entity
-Imports renbefen.pelrora.LabelPrintClient.Z01I01V01.Common
-Imports renbefen.pelrora.LabelPrintClient.Z01I01V01.Configuration
-Imports renbefen.pelrora.LabelPrintClient.Z01I01V01.Biz
-Imports renbefen.pelrora.LabelPrintClient.Z01I01V01.Utility
-Imports renbefen.pelrora.LabelPrintClient.Z01I01V01.Controls
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Common
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Biz
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
+Imports jp.pelrora.LabelPrintClient.Z01I01V01.Controls
 
 Imports Byd.Connection
-Imports renbefen.pelrora.LabelPrintClient.Z01I01V01
-Imports renbefen.pelrora.LabelPrintClient.M11P01V01
+Imports jp.pelrora.LabelPrintClient.Z01I01V01
+Imports jp.pelrora.LabelPrintClient.M11P01V01
 
-Namespace Global.renbefen.pelrora.LabelPrintClient.H02P01V01
+Namespace Global.jp.pelrora.LabelPrintClient.H02P01V01
     Partial Public Class Frm420107H02P01V01_1
         Inherits BaseEntryForm
         Implements IEntryForm
