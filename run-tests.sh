@@ -3,7 +3,7 @@
 # Ends with one line: "N passed, N failed" (", N skipped" when some are skipped).
 set -u
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/fonts.conf"
 log=$(mktemp)
 if [ -x db/dbctl.sh ]; then db/dbctl.sh start >/dev/null || { echo "0 passed, 1 failed"; exit 1; }; fi
 if ! dotnet build tests/Tests.vbproj -nologo -v:q -clp:ErrorsOnly; then echo "0 passed, 1 failed"; exit 1; fi

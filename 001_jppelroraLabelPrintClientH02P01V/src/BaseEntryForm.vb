@@ -27,6 +27,9 @@ Public Class BaseEntryForm
     '処理モード変数
     Protected ProcessMode As Integer = 0
     Protected ProcessModeDefault As Integer = 0
+    '処理モードの値（1:登録 2:更新）
+    Public Const MODE_ADD As Integer = 1
+    Public Const MODE_EDIT As Integer = 2
     '現在ページング保持用
     Protected NowGroup As Integer = 0
     Protected NowPage As Integer = 0

@@ -10,7 +10,7 @@ Public Class EntT070DTplpcPlnTrxHer
     Inherits jp.pelrora.LabelPrintClient.Z01I01V01.Entity.T070DTplpcPlnTrxHer
 
 #Region "共通項目取得（運賃用）"
-    Private Shared m_BizEx As jp.pelrora.LabelPrintClient.Z01I01V01.Biz.BizCommonEx
+    Private Shared m_BizEx As jp.pelrora.LabelPrintClient.Z01I01V01.Biz.BizCommon
 
     ''' <summary>
     ''' This holds fee results keyed by YupackUnchinParameterToString. It is set to Nothing at
@@ -986,7 +986,7 @@ Public Class EntT070DTplpcPlnTrxHer
         ' m_BizEx being set here first.
         m_hUnchinParamYupack = Nothing
         m_hUnchinParamYubin = Nothing
-        m_BizEx = New jp.pelrora.LabelPrintClient.Z01I01V01.Biz.BizCommonEx
+        m_BizEx = New jp.pelrora.LabelPrintClient.Z01I01V01.Biz.BizCommon
         m_OfficeData = New Hashtable
         m_PrintNoData = New Hashtable
         m_JigyoshoShishobakoKbn = New Hashtable

@@ -9,7 +9,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Fnc.FncUtl
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity.T070DpcPlnTrxHer.T070DpcPlnTrxData
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Fnc.FncCom
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility.DateUtil
-Imports jp.pelrora.LabelPrintClient.Z01I01V01.ServiceBase
+Imports jp.pelrora.LabelPrintClient.H02P01V01.ServiceBase
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Fnc.FncFre
 
 Partial Public Class Frm420107H02P01V01_1
@@ -36,7 +36,7 @@ Partial Public Class Frm420107H02P01V01_1
         ' is.
         NowGroup = 2
 
-        If ProcessMode <> ProcessModeKbn.Modify Then
+        If ProcessMode <> MODE_EDIT Then
             Me.fnc.SetGroupStatus(Me.NowGroup)
         End If
 
@@ -63,7 +63,7 @@ Partial Public Class Frm420107H02P01V01_1
 
         ' Only new entries get dates. The reception date is yyyyMMdd text from
         ' SqlHelper.GetNowDate, and the dispatch date field takes the local clock.
-        If ProcessMode = ProcessModeKbn.Create Then
+        If ProcessMode = MODE_ADD Then
             Dim nowDate As Date = SqlHelper.GetNowDate()
             Me.Ucl420107H02P01V01_Value_011.UketsukeDate = nowDate.ToString("yyyyMMdd")
             Me.Ucl420107H02P01V01_Value_011.txtHaisoyoteidd_ymd.Value = DateTime.Now

@@ -267,7 +267,7 @@ Partial Public Class Frm420107H02P01V01_2
                     If .txtTodoke_kokyaku_zip.Enabled And .txtTodoke_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
                         .txtTodoke_kokyaku_zip.BeginInvoke( _
                         New MethodInvoker(AddressOf _
-                                          Ucl420107H02P01V01_Value_04_011.txtTodoke_kokyaku_zip.SelectAll))
+                                          ShowPostalCodeRequiredMessage))
                         Return False
                     End If
                     ' One or two digits are rejected as well, so an enabled recipient code needs
@@ -275,7 +275,7 @@ Partial Public Class Frm420107H02P01V01_2
                     If .txtTodoke_kokyaku_zip.Enabled And (.txtTodoke_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "").Length < 3) Then
                         .txtTodoke_kokyaku_zip.BeginInvoke( _
                         New MethodInvoker(AddressOf _
-                                          Ucl420107H02P01V01_Value_04_011.txtTodoke_kokyaku_zip.SelectAll))
+                                          ShowPostalCodeLengthMessage))
                         Return False
                     End If
                     Dim todokeZip As String = String.Empty
@@ -1020,7 +1020,7 @@ Partial Public Class Frm420107H02P01V01_2
 
                         .txtGoirai_kokyaku_zip.BeginInvoke( _
                          New MethodInvoker(AddressOf _
-                         Ucl420107H02P01V01_Value_05_011.txtGoirai_kokyaku_zip.SelectAll))
+                         ShowPostalCodeLengthMessage2))
                         Return False
                     End If
                 End With

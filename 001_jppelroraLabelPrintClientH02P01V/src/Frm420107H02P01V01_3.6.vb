@@ -261,13 +261,13 @@ Partial Public Class Frm420107H02P01V01_3
                     If .txtTodoke_kokyaku_zip.Enabled = True And .txtTodoke_kokyaku_zip.Text.Trim().Replace("-", "").Replace("_", "") = String.Empty Then
                         ' BeginInvoke posts the selection handler to the UI message queue, so
                         ' it runs after this validation has returned instead of inside it.
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf txtTodoke_kokyaku_zip_Select))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeRequiredMessage))
                         Return False
                     End If
                     ' After the same stripping, "12-____" has two digits and is sent to the
                     ' partial-input handler. Three to six digits go on to the steps below.
                     If .txtTodoke_kokyaku_zip.Enabled = True And .txtTodoke_kokyaku_zip.Text.Trim().Replace("-", "").Replace("_", "").Length < 3 Then
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf txtTodoke_kokyaku_zip_Part))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeLengthMessage))
                         Return False
                     End If
                     Dim str_zipcode As String = String.Empty
@@ -1087,13 +1087,13 @@ Partial Public Class Frm420107H02P01V01_3
             Case Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Id
                 ' ####  郵便番号  ################################
                 If Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Enabled = True And Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Text.Trim().Replace("-", "").Replace("_", "") = String.Empty Then
-                    Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf txtGoirai_kokyaku_zip_Select))
+                    Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeRequiredMessage2))
                     Return False
                 End If
                 ' The non-empty condition means only one to two remaining digits go to the
                 ' partial-input handler.
                 If Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Enabled = True And Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Text.Trim().Replace("-", "").Replace("_", "").Length < 3 And Not Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Text.Trim().Replace("-", "").Replace("_", "") = "" Then
-                    Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf txtGoirai_kokyaku_zip_Part))
+                    Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeLengthMessage2))
                     Return False
                 End If
 

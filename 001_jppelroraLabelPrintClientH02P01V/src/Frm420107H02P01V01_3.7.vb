@@ -35,7 +35,7 @@ Partial Public Class Frm420107H02P01V01_3
     Private Sub Ucl420107H02P01V01_Value_14_txtTodoke_group_cd_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Ucl420107H02P01V01_Value_141.txtTodoke_group_cd.BeginInvoke(New MethodInvoker(Sub()
-
+                                                                                           CheckTodokeGroupCd()
                                                                                        End Sub))
 
     End Sub

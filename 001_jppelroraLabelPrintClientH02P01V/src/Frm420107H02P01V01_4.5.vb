@@ -305,13 +305,13 @@ Partial Public Class Frm420107H02P01V01_4
                     ' empty and "12-" as two digits. Both rules apply only while the box is
                     ' enabled; a disabled empty zip goes on to the later steps.
                     If .txtTodoke_kokyaku_zip.Enabled And .txtTodoke_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
-                        ' BeginInvoke queues InvokeTodokeZipEmpty on the UI thread to run
+                        ' BeginInvoke queues ShowYubinBangoError on the UI thread to run
                         ' after the current event finishes, not inside this check.
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf InvokeTodokeZipEmpty))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowYubinBangoError))
                         Return False
                     End If
                     If .txtTodoke_kokyaku_zip.Enabled And .txtTodoke_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "").Length < 3 Then
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf InvokeTodokeZipShort))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowYubinBangoKetaError))
                         Return False
                     End If
                     Dim strShiwakeZip As String = String.Empty
@@ -867,7 +867,7 @@ Partial Public Class Frm420107H02P01V01_4
                 ' Unlike the delivery zip, an empty sender zip is allowed. Only one or two
                 ' digits are rejected.
                 If Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.Enabled And Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "").Length < 3 And Not Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") = "" Then
-                    Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf InvokeGoiraiZipShort))
+                    Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowYubinBangoKetaError2))
                     Return False
                 End If
                 ' The JIS code is reset from T021SortNo before any validation. An unknown or

@@ -3,7 +3,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Business.MasterData
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility.Core
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Controls
-Imports Priralor.Connection
+Imports Byd.Connection
 
 Imports C1.Win.C1FlexGrid
 Imports System.Globalization
@@ -57,7 +57,7 @@ Partial Public Class Frm420107H02P01V01_4
     Private Sub Ucl420107H02P01V01_Value_14_txtTodoke_group_cd_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         'フォーカス長押し時の多重起動を防ぐために戻り値なしで実行
-        Ucl420107H02P01V01_Value_141.txtTodoke_group_cd.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf NowLeaveSetting))
+        Ucl420107H02P01V01_Value_141.txtTodoke_group_cd.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf CheckTodokeGroupCd))
     End Sub
 
 #End Region

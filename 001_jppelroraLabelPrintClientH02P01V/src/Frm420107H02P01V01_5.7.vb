@@ -1,5 +1,5 @@
 Imports jp.pelrora.LabelPrintClient.Z01I01V01
-Imports Priralor.Connection
+Imports Byd.Connection
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Controls
 Imports C1.Win.C1FlexGrid
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Classes
@@ -44,6 +44,13 @@ Partial Public Class Frm420107H02P01V01_5
         Ucl420107H02P01V01_Value_141.txtTodoke_group_cd.BeginInvoke(New MethodInvoker(AddressOf Ucl420107H02P01V01_Value_14_txtTodoke_group_cd_Leave_sub))
         ''バグＮｏ：＃７０４対応_汎用実装_20111027 Add end
         ''バグＮｏ：＃７１０対応追加終（すでに本番にもリリース済みの為、修正しない）
+    End Sub
+
+    ''' <summary>
+    ''' Leave の後に届け先グループコードを戻り値なしでチェックする（画面3・4・7の CheckTodokeGroupCd と同じ）。
+    ''' </summary>
+    Private Sub Ucl420107H02P01V01_Value_14_txtTodoke_group_cd_Leave_sub()
+        CheckItem(Ucl420107H02P01V01_Value_141.txtTodoke_group_cd)
     End Sub
 #End Region
 

@@ -195,6 +195,8 @@ Partial Public Class Frm420107H02P01V01_6
 
         AddHandler Ucl420107H02P01V01_Value_08_021.CmbAddService.SelectedIndexChanged, AddressOf SetPrintNoControl
 
+        AddHandler Ucl420107H02P01V01_Value_09_011.btnRyokinKeisan.Click, AddressOf CalculateUnchinAction
+
 
         ' Both engine calls return their status through this variable.
         Dim iRev As Long

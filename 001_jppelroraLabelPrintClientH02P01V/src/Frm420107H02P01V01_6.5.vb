@@ -320,11 +320,11 @@ Partial Public Class Frm420107H02P01V01_6
                 If .txtTodoke_kokyaku_zip.Enabled And .txtTodoke_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
                     ' BeginInvoke posts the message to run after this check has returned, instead
                     ' of opening a modal box in the middle of the focus change.
-                    .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf showZipMsg))
+                    .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipInputError))
                     Return False
                 Else
                     If .txtTodoke_kokyaku_zip.Enabled And .txtTodoke_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "").Length < 3 Then
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf showZipMsgLength))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipDigitError))
                         Return False
                     End If
                 End If
@@ -1150,7 +1150,7 @@ Partial Public Class Frm420107H02P01V01_6
             If Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.Enabled _
                 And Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "").Length < 3 _
                 And Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") <> "" Then
-                Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf showGoiraiZipMsgLength))
+                Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipDigitErrorAgain))
                 Return False
             End If
 

@@ -25,9 +25,9 @@ Partial Public Class Frm420107H02P01V01_7
 
 
     '2015/03/19 桁数チェック対応 added start
-    Dim LastTodoke_kokyaku_key_cd As String = String.Empty
-    Dim LastGoirai_kokyaku_key_cd As String = String.Empty
-    Dim LastShukka_kokyaku_key_cd As String = String.Empty
+    Public LastTodoke_kokyaku_key_cd As String = String.Empty
+    Public LastGoirai_kokyaku_key_cd As String = String.Empty
+    Public LastShukka_kokyaku_key_cd As String = String.Empty
     '2015/03/19 桁数チェック対応 added end
 
     ''' <summary>

@@ -279,13 +279,13 @@ Partial Public Class Frm420107H02P01V01_7
                         ' The message is posted with BeginInvoke so it runs after CheckItem has
                         ' returned and the focus change is finished, rather than inside the
                         ' validation call.
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf KokyakuZipBeginInvoke_TodokeSakiKokyakuZip))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeInputError1))
                         Return False
                     ' After the separators are removed, fewer than three digits are rejected. For
                     ' example "12_-____" leaves "12" (length 2) and fails, while "123-____" leaves
                     ' "123" and passes on to the lookups.
                     ElseIf .txtTodoke_kokyaku_zip.Enabled = True And .txtTodoke_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "").Length < 3 Then
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf KokyakuZip2BeginInvoke_TodokeSakiKokyakuZip))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeDigitError1))
                         Return False
                     End If
 
@@ -372,7 +372,7 @@ Partial Public Class Frm420107H02P01V01_7
                     ' An empty enabled phone field is reported through a posted message, the same
                     ' way as the zip field, and fails.
                     If .txtTodoke_kokyaku_tel.Enabled = True And .txtTodoke_kokyaku_tel.Text.Trim = String.Empty Then
-                        .txtTodoke_kokyaku_tel.BeginInvoke(New MethodInvoker(AddressOf KokyakuTelBeginInvoke_TodokeSakiKokyakuZip))
+                        .txtTodoke_kokyaku_tel.BeginInvoke(New MethodInvoker(AddressOf ShowTelNoInputError1))
                         Return False
                     End If
 
@@ -992,11 +992,11 @@ Partial Public Class Frm420107H02P01V01_7
                 End With
             Case Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.Id
                 If Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.Enabled = True And Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
-                    Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf KokyakuZipBeginInvoke_GoiraiKokyakuZip))
+                    Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeInputError2))
                     Return False
 
                 ElseIf Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.Enabled = True And Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "").Length < 3 And Not Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") = "" Then
-                    Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf KokyakuZip2BeginInvoke_GoiraiKokyakuZip))
+                    Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeDigitError2))
                     Return False
                 Else
                     Dim cd As String = Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_zip.Value.ToString.Replace("-", "").Replace("_", "")
@@ -1120,7 +1120,7 @@ Partial Public Class Frm420107H02P01V01_7
             Case Ucl420107H02P01V01_Value_05_021.txtGoirai_kokyaku_tel.Id
                 With Ucl420107H02P01V01_Value_05_021
                     If .txtGoirai_kokyaku_tel.Enabled = True And .txtGoirai_kokyaku_tel.Text.Trim = String.Empty Then
-                        .txtGoirai_kokyaku_tel.BeginInvoke(New MethodInvoker(AddressOf KokyakuTelBeginInvoke_GoiraiKokyakuZip))
+                        .txtGoirai_kokyaku_tel.BeginInvoke(New MethodInvoker(AddressOf ShowTelNoInputError2))
                         Return False
                     End If
 
@@ -1399,7 +1399,7 @@ Partial Public Class Frm420107H02P01V01_7
                 End With
             Case Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_zip.Id
                 If Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_zip.Enabled = True And Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
-                    Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf KokyakuZipBeginInvoke_ShukkaKokyakuZip))
+                    Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeInputError3))
                     Return False
                 End If
                 With Ucl420107H02P01V01_Value_121
@@ -1421,7 +1421,7 @@ Partial Public Class Frm420107H02P01V01_7
 
                 With Ucl420107H02P01V01_Value_121
                     If .txtSyuka_kokyaku_zip.Enabled = True And .txtSyuka_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "").Length < 3 And Not .txtSyuka_kokyaku_zip.Text.Trim.Replace("-", "").Replace("_", "") = "" Then
-                        .txtSyuka_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf KokyakuZip2BeginInvoke_ShukkaKokyakuZip))
+                        .txtSyuka_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCodeDigitError3))
                         Return False
                     Else
                         Dim cd As String = .txtSyuka_kokyaku_zip.Value.ToString.Replace("-", "").Replace("_", "")
@@ -1473,14 +1473,14 @@ Partial Public Class Frm420107H02P01V01_7
                         ' SelectedIndex -1 means nothing is selected. The check applies only when
                         ' the combo is enabled and m_RpsSitenrenkei_kbn is not "2".
                         If Ucl420107H02P01V01_Value_121.cmbLin_shop_cop_cd.SelectedIndex = -1 Then
-                            Ucl420107H02P01V01_Value_121.cmbLin_shop_cop_cd.BeginInvoke(New MethodInvoker(AddressOf CopCdIsEmptyBeginInvoke))
+                            Ucl420107H02P01V01_Value_121.cmbLin_shop_cop_cd.BeginInvoke(New MethodInvoker(AddressOf ShowSyukaIraisakiTensyoCdError))
                             Return False
                         End If
                     End If
                 End If
             Case Ucl420107H02P01V01_Value_121.txtSyuka_ymd.Id
                 If Ucl420107H02P01V01_Value_121.txtSyuka_ymd.Enabled And Ucl420107H02P01V01_Value_121.txtSyuka_ymd.Text.Trim.Replace("/", "") = String.Empty Then
-                    Ucl420107H02P01V01_Value_121.txtSyuka_ymd.BeginInvoke(New MethodInvoker(AddressOf ShukaYmdIsEmptyBeginInvoke))
+                    Ucl420107H02P01V01_Value_121.txtSyuka_ymd.BeginInvoke(New MethodInvoker(AddressOf ShowSyukaDateInputError))
                     Return False
                 End If
                 ' This compares strings, not dates. That is only valid while both sides are
@@ -1524,7 +1524,7 @@ Partial Public Class Frm420107H02P01V01_7
                 ' Hyphens and underscores are removed before the emptiness test, so a blank masked
                 ' phone entry counts as empty.
                 If Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_tel.Enabled = True And Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_tel.Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
-                    Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_tel.BeginInvoke(New MethodInvoker(AddressOf KokyakuTelBeginInvoke_ShukkaKokyakuZip))
+                    Ucl420107H02P01V01_Value_121.txtSyuka_kokyaku_tel.BeginInvoke(New MethodInvoker(AddressOf ShowTelNoInputError3))
                     Return False
                 Else
                     With Ucl420107H02P01V01_Value_121

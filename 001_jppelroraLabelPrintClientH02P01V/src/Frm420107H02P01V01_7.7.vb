@@ -63,6 +63,7 @@ Partial Public Class Frm420107H02P01V01_7
 
         valueControl.txtTodoke_group_cd.BeginInvoke(New MethodInvoker(Sub()
                                                                           If Me.Controls.Contains(parentControl) Then
+                                                                              CheckTodokeGroupCd()
                                                                           End If
                                                                       End Sub))
 

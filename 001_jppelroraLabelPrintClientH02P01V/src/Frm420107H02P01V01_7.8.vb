@@ -260,7 +260,7 @@ Partial Public Class Frm420107H02P01V01_7
                     End If
 
                     Dim sPlayTimeDate As String = Ucl420107H02P01V01_Value_131.txtPlay_ymd.Text.Trim
-                    Dim sPlayTime As String = Priralor.Connection.DBHelper.GetString(CType(Ucl420107H02P01V01_Value_131.cmbPlay_hh, ComboBox).SelectedValue)
+                    Dim sPlayTime As String = Byd.Connection.DBHelper.GetString(CType(Ucl420107H02P01V01_Value_131.cmbPlay_hh, ComboBox).SelectedValue)
 
                     '配達希望指定日がある場合か、配達希望指定時間帯がある場合には、
                     '配達指定日・時間帯区分を設定し、その他の区分を設定しない

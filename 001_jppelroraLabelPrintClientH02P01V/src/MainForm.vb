@@ -54,6 +54,7 @@ Public Class MainForm
         ' args(0) is converted to Integer on the assignment above, and a non-numeric value
         ' throws there.
         Sbt = args(1)
+        Type = "0"
         Z01I01V01.Configuration.SystemContext.CommonPdt = 1
         '### 20111025 Ver1.0.3 修正 END ###
     End Sub

@@ -298,7 +298,7 @@ Partial Public Class ServiceBase
                                 Return False
                             End If
                     End Select
-                Case "5"
+                Case "5", "6"
                     If (BizCommon.GetDaibikiKbnSyukka(argData, DR, tblSabCd, kgt_country_code, BizCommon.GETKIND.Update)) = False Then
                         MessageBox.Show(MessageManger.GetMessage("E0742019048", _
                                         New String() {}), _

@@ -310,7 +310,7 @@ Partial Public Class ServiceBase
                         End If
                     End If
 
-                Case "5"
+                Case "5", "6"
                     If BizCommon.GetDaibikiKbnSyukka(argData, daibikiRow, daibikiHymKomoku, giraiNo, BizCommon.GETKIND.Touroku) = False Then
                         MessageBox.Show(MessageManger.GetMessage("E0742019048"), "エラー",
                                         MessageBoxButtons.OK, MessageBoxIcon.Error)

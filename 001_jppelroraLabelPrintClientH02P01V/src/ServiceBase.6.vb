@@ -224,7 +224,7 @@ Partial Public Class ServiceBase
                         End If
                     End If
 
-                Case "5"
+                Case "5", "6"
                     '代引き会員区分　を抽出
                     If BizCommon.GetDaibikiKbnSyukka(argData _
                                                      , drMemberLinDic _

@@ -560,7 +560,7 @@ Partial Public Class ServiceBase
                 End If
             ' Remote shipment uses its own lookup, with the same "2"-to-"1" rule and "1" on
             ' failure.
-            Case "5"  '遠隔出荷
+            Case "5", "6"  '遠隔出荷
                 ' 代表取りまとめ区分を取得
                 If Not BizCommon.GetDaibikiKbnSyukka(argT070DpcPlnTrxHerData, _
                                                      drMemberLinDic, _

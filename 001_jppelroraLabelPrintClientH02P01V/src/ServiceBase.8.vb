@@ -600,7 +600,7 @@ Partial Public Class ServiceBase
         Select Case data.Head.input_kbn
             Case "1", "2", "3", "4"
                 shukaRenkei = BizCommon.GetDaibikiKbnStandard(data, MstData, shitenCSVData, errorNo, BizCommon.GETKIND.Unchin)
-            Case "5"
+            Case "5", "6"
                 shukaRenkei = BizCommon.GetDaibikiKbnSyukka(data, MstData, shitenCSVData, errorNo, BizCommon.GETKIND.Unchin)
             Case "7" ' 出荷連携
                 Dim allTable As New DataTable

@@ -71,7 +71,7 @@ Partial Public Class ServiceBase
             Case "1", "3", "2", "4"
                 '入力区分１：ダイレクト、入力区分３：Ｃ７、入力区分２：ダイレクト（別納）の場合
                 GetDataResult = BizCommon.GetDaibikiKbnStandard(argData, SyukadenDataTableRow, SyukadenDataTable, SyukadenStation, BizCommon.GETKIND.Sashidashimoto)
-            Case "5"
+            Case "5", "6"
                 '入力区分5：出局の場合
                 GetDataResult = BizCommon.GetDaibikiKbnSyukka(argData, SyukadenDataTableRow, SyukadenDataTable, SyukadenStation, BizCommon.GETKIND.Sashidashimoto)
             Case "7"

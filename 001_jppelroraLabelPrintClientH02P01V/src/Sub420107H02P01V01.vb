@@ -68,7 +68,7 @@ Public Class Sub420107H02P01V01
                     'エラーならメッセージ表示
                     MessageBox.Show(Utility.MessageManger.GetMessage("E0742019048"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
-            Case "5"
+            Case "5", "6"
                 '出荷案内時の表示処理()
                 If (Not Biz.BizCommon.GetDaibikiKbnSyukka(T070DpcPlnTrxHerData, TEST_daibikiKbn, selectedDaibiki, dpckanryoukbn)) Then
                     'エラーならメッセージ表示

@@ -548,7 +548,7 @@ Partial Public Class Svc420107H02P01V01_1
     ''' 受付画面１フォーム初期クリア処理
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ClearView()
+    Public Overloads Sub ClearView()
         ' The generic pass runs first; the two panels cleared afterwards reset their own
         ' fields, and the saved customer key codes are reset so a new entry is not compared
         ' with the last one.

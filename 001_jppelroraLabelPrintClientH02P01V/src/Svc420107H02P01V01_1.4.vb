@@ -13,7 +13,7 @@ Partial Public Class Svc420107H02P01V01_1
     ''' Resets the screen between labels while keeping the template layout. A template must be
     ''' selected in cmbTemplate, because its SelectedValue is converted with ToString.
     ''' </summary>
-    Public Sub ClearContinuousView()
+    Public Overloads Sub ClearContinuousView()
         'テンプレート設定値の取得
         Dim dt As DataTable = EntTemplate.SelectSettingData(DirectCast(m_form.cmbTemplate, ComboBox).SelectedValue.ToString())
         Me.m_Conveni = False

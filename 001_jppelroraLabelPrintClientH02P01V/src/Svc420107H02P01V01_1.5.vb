@@ -7,7 +7,7 @@ Imports jp.pelrora.LabelPrintClient.P01P01V02.API
 Imports jp.pelrora.LabelPrintClient.H02P01V01.UIControl
 Imports C1.Win.C1FlexGrid
 Imports jp.pelrora.LabelPrintClient.P01P01V02.BLL
-Imports Priralor.Connection
+Imports Byd.Connection
 
 Partial Public Class Svc420107H02P01V01_1
     Inherits ServiceBase
@@ -147,7 +147,7 @@ Partial Public Class Svc420107H02P01V01_1
     ''' <summary>
     ''' 新規登録
     ''' </summary>
-    Public Function InsertData() As Boolean
+    Public Overloads Function InsertData() As Boolean
         Dim isOk As Boolean = False
 
         Call GetData(tempData, 1)
@@ -170,7 +170,7 @@ Partial Public Class Svc420107H02P01V01_1
     ''' <summary>
     ''' 更新登録
     ''' </summary>
-    Public Function UpdateData() As Boolean
+    Public Overloads Function UpdateData() As Boolean
         Dim isOk As Boolean = False
         Call GetData(tempData, 1)
 

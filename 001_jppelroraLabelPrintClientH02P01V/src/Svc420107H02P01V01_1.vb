@@ -79,7 +79,7 @@ Partial Public Class Svc420107H02P01V01_1
     '    ・ヘッダコントロールのデータを設定する。
     '
     '------------------------------------------------------------------------
-    Public Sub SetHeadData()
+    Public Overloads Sub SetHeadData()
 
         With m_form
 

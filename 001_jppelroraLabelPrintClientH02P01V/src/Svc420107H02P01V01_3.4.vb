@@ -66,7 +66,7 @@ Partial Public Class Svc420107H02P01V01_3
     ''' <summary>
     ''' 画面をクリアする
     ''' </summary>
-    Public Sub ClearView()
+    Public Overloads Sub ClearView()
         ClearView(m_form.Controls)
         m_form.Ucl420107H02P01V01_Value_031.ClearView()
         ' The remembered customer keys are emptied with the controls so nothing from the
@@ -89,7 +89,7 @@ Partial Public Class Svc420107H02P01V01_3
     ''' <summary>
     ''' 画面をクリアする(連続登録用処理)
     ''' </summary>
-    Public Sub ClearContinuousView()
+    Public Overloads Sub ClearContinuousView()
 
         ' SelectedValue must be set: with no template selected, ToString fails before anything
         ' is cleared.

@@ -1,5 +1,5 @@
 Imports jp.pelrora.LabelPrintClient.Sys.Fnc
-Imports Priralor.Connection
+Imports Byd.Connection
 
 Imports jp.pelrora.LabelPrintClient.Z01I01V01
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
@@ -22,9 +22,9 @@ Partial Public Class Svc420107H02P01V01_3
     ''' <summary>
     ''' ヘッダー部の初期化
     ''' </summary>
-    Public Sub SetHeadData()
+    Public Overloads Sub SetHeadData()
         With m_form
-            .lblLogin_user_id.Text = Z01I01V01.Heads.login_user_id
+            .lblLogin_user_id.Text = Heads.login_user_id
             .lblProNm.Text = Frm420107H02P01V01_3.FORM_NM
         End With
     End Sub

@@ -49,18 +49,18 @@ Partial Public Class Svc420107H02P01V01_5
         End If
 
         '元担当者/元PC/元ログイン
-        CType(Me.m_form.Ucl420107H02P01V01_Value_10.cmbMoto_commember_id, ListControl).SelectedValue = String.Format("{0},{1},{2}", _
+        CType(Me.m_form.Ucl420107H02P01V01_Value_101.cmbMoto_commember_id, ListControl).SelectedValue = String.Format("{0},{1},{2}", _
                       Core.ReplaceNullValueAsString(row.Item("moto_commember_id"), "").Trim(), _
                       Core.ReplaceNullValueAsString(row.Item("moto_pc_id"), "").Trim(), _
                       Core.ReplaceNullValueAsString(row.Item("moto_login_user_id"), "").Trim())
         '先担当者/先PC/先ログイン
-        CType(Me.m_form.Ucl420107H02P01V01_Value_11_01.cmbSaki_com_member_id, ListControl).SelectedValue = String.Format("{0},{1},{2}", _
+        CType(Me.m_form.Ucl420107H02P01V01_Value_11_011.cmbSaki_com_member_id, ListControl).SelectedValue = String.Format("{0},{1},{2}", _
                        Core.ReplaceNullValueAsString(row.Item("saki_com_member_id"), "").Trim(), _
                        Core.ReplaceNullValueAsString(row.Item("saki_com_pc_id"), "").Trim(), _
                        Core.ReplaceNullValueAsString(row.Item("saki_login_user_id"), "").Trim())
 
         '集荷希望区分　
-        With Me.m_form.Ucl420107H02P01V01_Value_11_01
+        With Me.m_form.Ucl420107H02P01V01_Value_11_011
             ' Only "1" checks the box; any other value, including blank, unchecks it.
             If DBHelper.GetString(row.Item("syuka_kibou_kbn")) = "1" Then
                 CType(.chkSyuka_kibou_kbn, CheckBox).Checked = True
@@ -81,32 +81,32 @@ Partial Public Class Svc420107H02P01V01_5
 
 
         '－受付日　
-        CType(Me.m_form.Ucl420107H02P01V01_Value_01_01.txtUketsuke_ymd, Label).Text = DBHelper.GetInt(row.Item("uketsuke_ymd")).ToString("####/##/##")
+        CType(Me.m_form.Ucl420107H02P01V01_Value_01_011.txtUketsuke_ymd, Label).Text = DBHelper.GetInt(row.Item("uketsuke_ymd")).ToString("####/##/##")
         '配送予定日　
-        Me.m_form.Ucl420107H02P01V01_Value_01_01.txtHaisoyoteidd_ymd.Text = DBHelper.GetString(row.Item("haisoyoteidd_ymd"))
+        Me.m_form.Ucl420107H02P01V01_Value_01_011.txtHaisoyoteidd_ymd.Text = DBHelper.GetString(row.Item("haisoyoteidd_ymd"))
         '配送予定時間区分
         If DBHelper.GetString(row.Item("haisoyoteitime_kbn")) = Me.YUPACK_KANYI Then
             ' Any value other than YUPACK_KANYI selects the second time radio.
-            CType(Me.m_form.Ucl420107H02P01V01_Value_01_01.rdoHaisoyoteitime_kbn1, RadioButton).Checked = True
+            CType(Me.m_form.Ucl420107H02P01V01_Value_01_011.rdoHaisoyoteitime_kbn1, RadioButton).Checked = True
         Else
-            CType(Me.m_form.Ucl420107H02P01V01_Value_01_01.rdoHaisoyoteitime_kbn2, RadioButton).Checked = True
+            CType(Me.m_form.Ucl420107H02P01V01_Value_01_011.rdoHaisoyoteitime_kbn2, RadioButton).Checked = True
         End If
         '出荷期限日　
-        Me.m_form.Ucl420107H02P01V01_Value_01_01.txtSyukka_kigen_ymd.Text = DBHelper.GetString(row.Item("syukka_kigen_ymd"))
+        Me.m_form.Ucl420107H02P01V01_Value_01_011.txtSyukka_kigen_ymd.Text = DBHelper.GetString(row.Item("syukka_kigen_ymd"))
 
         '届け期限日　
-        Me.m_form.Ucl420107H02P01V01_Value_01_01.txtTochaku_kigen_ymd.Text = DBHelper.GetString(row.Item("tochaku_kigen_ymd"))
+        Me.m_form.Ucl420107H02P01V01_Value_01_011.txtTochaku_kigen_ymd.Text = DBHelper.GetString(row.Item("tochaku_kigen_ymd"))
 
         'お客様管理No　
-        CType(Me.m_form.Ucl420107H02P01V01_Value_01_01.txtOkyakusama_kanri_no, TextBox).Text = DBHelper.GetString(row.Item("okyakusama_kanri_no")).Trim()
+        CType(Me.m_form.Ucl420107H02P01V01_Value_01_011.txtOkyakusama_kanri_no, TextBox).Text = DBHelper.GetString(row.Item("okyakusama_kanri_no")).Trim()
         '受注No　
-        CType(Me.m_form.Ucl420107H02P01V01_Value_01_01.txtJyuchu_no, TextBox).Text = DBHelper.GetString(row.Item("jyuchu_no"))
+        CType(Me.m_form.Ucl420107H02P01V01_Value_01_011.txtJyuchu_no, TextBox).Text = DBHelper.GetString(row.Item("jyuchu_no"))
         'ツイセキNo　
-        CType(Me.m_form.Ucl420107H02P01V01_Value_01_01.txtTsuiseki_no, TextBox).Text = DBHelper.GetString(row.Item("tsuiseki_no"))
+        CType(Me.m_form.Ucl420107H02P01V01_Value_01_011.txtTsuiseki_no, TextBox).Text = DBHelper.GetString(row.Item("tsuiseki_no"))
         '代表追跡No
-        CType(Me.m_form.Ucl420107H02P01V01_Value_01_01.txtDaihyo_tsuiseki_no, TextBox).Text = DBHelper.GetString(row.Item("daihyo_tsuiseki_no"))
+        CType(Me.m_form.Ucl420107H02P01V01_Value_01_011.txtDaihyo_tsuiseki_no, TextBox).Text = DBHelper.GetString(row.Item("daihyo_tsuiseki_no"))
 
-        With Me.m_form.Ucl420107H02P01V01_Value_02_02
+        With Me.m_form.Ucl420107H02P01V01_Value_02_021
             'ゆうパック種別
             If DBHelper.GetString(row.Item("motochaku_sbt")) = "0" And DBHelper.GetString(row.Item("daibiki_sbt")) = "0" Then
                 ' Only the three listed motochaku/daibiki pairs select a radio. Any other
@@ -139,7 +139,7 @@ Partial Public Class Svc420107H02P01V01_5
             .txtSongaiyosyo_amn.Text = DBHelper.GetString(row.Item("songaiyosyo_amn"))
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_03
+        With Me.m_form.Ucl420107H02P01V01_Value_031
             '代引品代
             .txtDaibiki_shinadai_kingaku.Text = DBHelper.GetString(row.Item("daibiki_shinadai_kingaku"))
             '消費税 
@@ -161,7 +161,7 @@ Partial Public Class Svc420107H02P01V01_5
             CType(.lblDaibiki_shinasokin_amn, Label).Text = DBHelper.GetDecimal(row.Item("daibiki_shinasokin_amn")).ToString("#,##0")
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_13
+        With Me.m_form.Ucl420107H02P01V01_Value_131
             '空港利用区分　　
             If DBHelper.GetString(row.Item("kukoriyo_kbn")) = "1" Then
                 CType(.rdoKukoriyo_kbn1, RadioButton).Checked = True
@@ -191,7 +191,7 @@ Partial Public Class Svc420107H02P01V01_5
 
         ' The group name is looked up from the text just written into the code box, so the
         ' name lookup must stay after that assignment.
-        With Me.m_form.Ucl420107H02P01V01_Value_14
+        With Me.m_form.Ucl420107H02P01V01_Value_141
             '届先グループコード　
             CType(.txtTodoke_group_cd, TextBox).Text = DBHelper.GetString(row.Item("todoke_group_cd"))
 
@@ -199,7 +199,7 @@ Partial Public Class Svc420107H02P01V01_5
             .lblTodoke_group_nm.Text = T070GrpDlivryPlcMst.GetTodokeGroupNm(CType(.txtTodoke_group_cd, TextBox).Text)
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_04
+        With Me.m_form.Ucl420107H02P01V01_Value_041
             '届先顧客郵便番号
             CType(.txtTodoke_kokyaku_zip, MaskedTextBox).Text = DBHelper.GetString(row.Item("todoke_kokyaku_zip"))
 
@@ -307,7 +307,7 @@ Partial Public Class Svc420107H02P01V01_5
         End With
 
 
-        With Me.m_form.Ucl420107H02P01V01_Value_05
+        With Me.m_form.Ucl420107H02P01V01_Value_051
             '依頼主と集荷先　　
             If DBHelper.GetString(row.Item("goirai_riyo_doitsu_kbn")) = "1" Then
                 CType(.chkGoirai_riyo_doitsu_kbn, CheckBox).Checked = True
@@ -368,7 +368,7 @@ Partial Public Class Svc420107H02P01V01_5
         End With
 
 
-        With Me.m_form.Ucl420107H02P01V01_Value_06
+        With Me.m_form.Ucl420107H02P01V01_Value_061
             '記事名   
             CType(.txtKiji1_nm, TextBox).Text = DBHelper.GetString(row.Item("kiji1_nm"))
             CType(.txtKiji2_nm, TextBox).Text = DBHelper.GetString(row.Item("kiji2_nm"))
@@ -376,7 +376,7 @@ Partial Public Class Svc420107H02P01V01_5
 
         ' The set product name is looked up from the code box text, so the code must be
         ' written before the lookup.
-        With Me.m_form.Ucl420107H02P01V01_Value_15
+        With Me.m_form.Ucl420107H02P01V01_Value_151
             '集合商品コート　
             CType(.txtSetshohin_cd, TextBox).Text = DBHelper.GetString(row.Item("setshohin_cd"))
             '集合商品名　
@@ -386,7 +386,7 @@ Partial Public Class Svc420107H02P01V01_5
             CType(.cmbSetshohin_kbn, ListControl).SelectedValue = DBHelper.GetString(row.Item("setshohin_kbn"))
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_07_02
+        With Me.m_form.Ucl420107H02P01V01_Value_07_021
             '商品特記事項  '※2009/01/20 RSV2対応 ADD START ------------------------------------------------------------
             If DBHelper.GetString(row.Item("waremono_kbn")) = "1" Then
                 CType(.chkWaremono_kbn, CheckBox).Checked = True
@@ -456,7 +456,7 @@ Partial Public Class Svc420107H02P01V01_5
 
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_17
+        With Me.m_form.Ucl420107H02P01V01_Value_171
             ' Normalizes tax_rate_kbn in the caller's detail table before binding. A blank or
             ' whitespace-only value takes the code_no of the first row of the sorted "消費税率区分"
             ' code list, so that list must have at least one row. Any other value is stored
@@ -475,7 +475,7 @@ Partial Public Class Svc420107H02P01V01_5
             DirectCast(.frgGrid, C1.Win.C1FlexGrid.C1FlexGridBase).DataSource = dtDetail
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_08
+        With Me.m_form.Ucl420107H02P01V01_Value_081
             .txtHaitatsushitei_ymd.Text = DBHelper.GetString(row.Item("haitatsushitei_ymd"))
             CType(.cmbHaitatsushitei_zon_kbn, ListControl).SelectedValue = DBHelper.GetString(row.Item("haitatsushitei_zon_kbn"))
             '保管期間
@@ -509,7 +509,7 @@ Partial Public Class Svc420107H02P01V01_5
 
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_09
+        With Me.m_form.Ucl420107H02P01V01_Value_091
             'ゆうパック単一割・複数割区分　
             If DBHelper.GetString(row.Item("yupack_doitsuwari_kbn")) = "1" And DBHelper.GetString(row.Item("yupack_fukusuwari_kbn")) = "0" Then
                 ' Only the three listed pairs select a radio. Both flags "1", or any other
@@ -553,7 +553,7 @@ Partial Public Class Svc420107H02P01V01_5
             CType(.unchin_total_amt, Label).Text = unchin_total_amt.ToString("#,##0")
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_16
+        With Me.m_form.Ucl420107H02P01V01_Value_161
             'フリー備考１　　　
             CType(.txtFree_biko01, TextBox).Text = DBHelper.GetString(row.Item("free_biko01"))
             'フリー備考２　　　
@@ -576,7 +576,7 @@ Partial Public Class Svc420107H02P01V01_5
             CType(.txtFree_biko10, TextBox).Text = DBHelper.GetString(row.Item("free_biko10"))
         End With
 
-        With Me.m_form.Ucl420107H02P01V01_Value_02_02
+        With Me.m_form.Ucl420107H02P01V01_Value_02_021
             '印刷指示番号
             'Modify 20110718 印刷管理No =""の場合cmbPrint_noに対して処理　START
             If DBHelper.GetString(row.Item("print_no")).Trim.Equals(String.Empty) Then
@@ -614,12 +614,12 @@ Partial Public Class Svc420107H02P01V01_5
         ' whatever text it already had.
         If calculateSoutatsuDate(dtHead, sendDate, sendTime) Then
             ' 送達予定日時の表示
-            If CType(Me.m_form.Ucl420107H02P01V01_Value_02_02.rdo_Jyuryo_sbt1, RadioButton).Checked Then
+            If CType(Me.m_form.Ucl420107H02P01V01_Value_02_021.rdo_Jyuryo_sbt1, RadioButton).Checked Then
                 ' 重量種別が「超速達」の場合、翌日に設定
                 sendDate = sendDate.AddDays(1)
             End If
             ' Shown as yyyy/MM/dd, then a space, then sendTime as returned.
-            CType(Me.m_form.Ucl420107H02P01V01_Value_08.LabelEx2, Label).Text = String.Format("{0:yyyy/MM/dd} {1}", sendDate, sendTime)
+            CType(Me.m_form.Ucl420107H02P01V01_Value_081.LabelEx2, Label).Text = String.Format("{0:yyyy/MM/dd} {1}", sendDate, sendTime)
         End If
 
     End Sub

@@ -51,7 +51,7 @@ Partial Public Class Svc420107H02P01V01_5
     ''' クリア（差出人については変更があればリセットする。）
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ClearView()
+    Public Overloads Sub ClearView()
         Me.ClearView(m_form.Controls)
         Me.m_form.Ucl420107H02P01V01_Value_031.ClearView()
         ' Only ClearView resets these keys and the COD amount. The continuous and login clears
@@ -67,7 +67,7 @@ Partial Public Class Svc420107H02P01V01_5
     ''' クリア 連続印字
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ClearContinuousView()
+    Public Overloads Sub ClearContinuousView()
         ' Requires a selected template; SelectedValue is dereferenced without a null check.
         Dim dtTpl As DataTable = EntTemplate.SelectSettingData(m_form.cmbTemplate.SelectedValue.ToString)
 

@@ -461,7 +461,7 @@ Partial Public Class Svc420107H02P01V01_5
     '　 返り値   : 正常(True),失敗(False)
     '   機能説明 : 追加処理データの準備を行いSQLへ渡す
     '===============================================================================================================================
-    Public Function InsertData() As Boolean
+    Public Overloads Function InsertData() As Boolean
 
         Dim blnRtn As Boolean = False
         ' Mode 1 builds tempData from the screen before the insert.
@@ -486,7 +486,7 @@ Partial Public Class Svc420107H02P01V01_5
         Return blnRtn
     End Function
 
-    Public Function UpdateData() As Boolean
+    Public Overloads Function UpdateData() As Boolean
 
         Dim blnRtn As Boolean = False
 

@@ -4,7 +4,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 Imports jp.pelrora.LabelPrintClient.Z02I01V01.Entity
 Imports jp.pelrora.LabelPrintClient.Z02I01V01.Control
 Imports Priralor.MessageException
-Imports Priralor.Connection
+Imports Byd.Connection
 
 Partial Public Class Svc420107H02P01V01_5
     Inherits ServiceBase
@@ -42,7 +42,7 @@ Partial Public Class Svc420107H02P01V01_5
     ''' ヘッダ部表示内容設定
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub SetHeadData()
+    Public Overloads Sub SetHeadData()
 
         With m_form
             .lblLogin_user_id.Text = Heads.login_user_id
@@ -122,7 +122,7 @@ Partial Public Class Svc420107H02P01V01_5
         Dim data As New T070DpcPlnTrxHer.T070DpcPlnTrxData
         ' Snapshot of the form as it stands now, compared below with compareRow, which holds the
         ' form as it was right after the previous page load.
-        Me.GetData(data, OverLapStatus.SYOSEI)
+        Me.GetData(data, 2)
 
         ' Only type "2" asks before discarding; LoginAndNextFlg skips the question.
         If type = "2" And LoginAndNextFlg = False Then
@@ -261,7 +261,7 @@ Partial Public Class Svc420107H02P01V01_5
         SetConveniEnabled()
         ' Taken after every setter above has run, so the next page change flags only edits made by
         ' the user, not values written during this load.
-        Call Me.GetData(compareRow, OverLapStatus.SYOSEI)
+        Call Me.GetData(compareRow, 2)
 
         Call ShiteibasyoCheck()
 

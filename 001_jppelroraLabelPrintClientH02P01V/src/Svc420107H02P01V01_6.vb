@@ -51,7 +51,7 @@ Public Class Svc420107H02P01V01_6
     ''' 画面のヘッダー部分を編集します
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub SetHeadData()
+    Public Overloads Sub SetHeadData()
         With m_form
             .lblLogin_user_id.Text = Heads.login_user_id
             .lblProNm.Text = Frm420107H02P01V01_6.FORM_NM
@@ -626,7 +626,7 @@ Public Class Svc420107H02P01V01_6
     ''' 画面クリア
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ClearView()
+    Public Overloads Sub ClearView()
         ClearView(m_form.Controls)
         m_form.Ucl420107H02P01V01_Value_07_031.ClearView()
         m_form.LastTodoke_kokyaku_key_cd = String.Empty
@@ -641,7 +641,7 @@ Public Class Svc420107H02P01V01_6
     ''' 画面クリア
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ClearContinuousView()
+    Public Overloads Sub ClearContinuousView()
         ' Fields are cleared only when the selected template has setting rows. The print number,
         ' collection group and set product are handled in every case. A template must be selected.
         Dim dtSetting As DataTable = EntTemplate.SelectSettingData(m_form.cmbTemplate.SelectedValue.ToString)
@@ -919,7 +919,7 @@ Public Class Svc420107H02P01V01_6
 
         '商品一覧
         With m_form.Ucl420107H02P01V01_Value_07_031
-            Dim cdSet As String = CType(m_form.Ucl420107H02P01V01_Value_151.txtSetshohin_cd, Controls.TextBox).Text
+            Dim cdSet As String = CType(m_form.Ucl420107H02P01V01_Value_151.txtSetshohin_cd, TextBox).Text
             Dim dtSet As DataTable = T070GrpPdtMst.GetSetShohinData(cdSet)
 
             Dim meisaiNo As Integer = 0
@@ -1371,7 +1371,7 @@ Public Class Svc420107H02P01V01_6
     ''' <summary>
     ''' データの登録
     ''' </summary>
-    Public Function InsertData() As Boolean
+    Public Overloads Function InsertData() As Boolean
         Dim blnRet As Boolean
 
         ' DB Data Get
@@ -1396,7 +1396,7 @@ Public Class Svc420107H02P01V01_6
     ''' <summary>
     ''' データの更新
     ''' </summary>
-    Public Function UpdateData() As Boolean
+    Public Overloads Function UpdateData() As Boolean
         Dim blnRet As Boolean = False
 
         ' DB Data Get

@@ -85,7 +85,7 @@ Public Class Svc420107H02P01V01_7
     ''' ヘッダー処理
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub SetHeadData()
+    Public Overloads Sub SetHeadData()
         With m_form
 
             '職員ID
@@ -956,7 +956,7 @@ Public Class Svc420107H02P01V01_7
     ''' 連行時画面クリア処理
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ClearContinuousView()
+    Public Overloads Sub ClearContinuousView()
         Dim templateSettingData As DataTable = EntTemplate.SelectSettingData(m_form.cmbTemplate.SelectedValue.ToString)
         ' SetPageData locks these four controls; continuous entry opens them again before
         ' clearing.
@@ -2069,7 +2069,7 @@ Public Class Svc420107H02P01V01_7
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function InsertData() As Boolean
+    Public Overloads Function InsertData() As Boolean
         InsertData = False
         'データ取得処理
         GetData(tempData, 1)
@@ -2091,7 +2091,7 @@ Public Class Svc420107H02P01V01_7
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function UpdateData() As Boolean
+    Public Overloads Function UpdateData() As Boolean
         UpdateData = False
         'データ取得処理
         GetData(tempData, 1)

@@ -260,7 +260,7 @@ Public Class ucl420107H02P01V01_Value_03
                     '0件：代引き連携マスタにデータがありません。
                     RetDaibiki = "1"
                 End If
-            Case "5"
+            Case "5", "6"
                 ' 出荷
                 If Biz.BizCommon.GetDaibikiKbnSyukka(Data, RetCommonDataRow, blDaibikiData, RetDaibiki) = False Then
                     '一件以上存在しない場合

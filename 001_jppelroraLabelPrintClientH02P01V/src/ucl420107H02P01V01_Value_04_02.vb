@@ -2,7 +2,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Controls
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
-Imports Priralor.Connection
+Imports Byd.Connection
 Public Class ucl420107H02P01V01_Value_04_02
     Inherits Z01I01V01.Controls.CollapseGroupBox
 
@@ -400,7 +400,7 @@ Public Class ucl420107H02P01V01_Value_04_02
         tbl = T070CodMst.GetCodeList("郵便局名URL")
         ' Nothing opens when the code list has no rows; only the first row's code_nm is used.
         If tbl.Rows.Count > 0 Then
-            Dim ptyget As String = Priralor.Connection.DBHelper.GetString(tbl.Rows(0)("code_nm"))
+            Dim ptyget As String = Byd.Connection.DBHelper.GetString(tbl.Rows(0)("code_nm"))
             System.Diagnostics.Process.Start(ptyget)
         End If
     End Sub

@@ -2,6 +2,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 Imports Byd.Connection
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.CenterInterface
+Imports jp.pelrora.LabelPrintClient.H02P01V01.ServiceBase
 
 Partial Public Class ucl420107H02P01V01_Value_05_01
 

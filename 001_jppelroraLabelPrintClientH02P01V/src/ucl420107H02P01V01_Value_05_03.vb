@@ -3,7 +3,7 @@ Option Strict On
 
 Imports System.Windows.Forms
 Imports jp.pelrora.LabelPrintClient.Z01I01V01
-Imports Priralor.Connection
+Imports Byd.Connection
 
 ''' <summary>
 ''' Sender entry panel. Each field is registered under the same key as its label's Tag (for example

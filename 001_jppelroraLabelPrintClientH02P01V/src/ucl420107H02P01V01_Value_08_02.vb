@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 Imports Priralor
-Imports Priralor.Connection
+Imports Byd.Connection
 
 Imports jp.pelrora.LabelPrintClient.Z01I01V01
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Controls

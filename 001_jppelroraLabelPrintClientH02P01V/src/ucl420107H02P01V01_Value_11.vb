@@ -16,7 +16,7 @@ Public Class ucl420107H02P01V01_Value_11
             cmbSaki_com_member_id.ValueMember = "VALUE_MEMBER"          '値
             cmbSaki_com_member_id.DisplayMember = "DISPLAY_MEMBER" 'テキスト
 
-            Dim dt As DataTable = Z01I01V01.Entity.T070MemberHndlngPlcLnkageDic.GetMemberUserList(True)
+            Dim dt As DataTable = Z01I01V01.Entity.T070MemberHndlngPlcLnkageDic.GetMemberUserList()
             Dim dr As DataRow = dt.NewRow
             ' Bound after ValueMember and DisplayMember are set, so items show DISPLAY_MEMBER
             ' and SelectedValue matches VALUE_MEMBER.

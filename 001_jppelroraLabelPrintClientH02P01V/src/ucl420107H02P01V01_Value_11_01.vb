@@ -41,7 +41,7 @@ Public Class ucl420107H02P01V01_Value_11_01
             cmbSaki_com_member_id.ValueMember = "VALUE_MEMBER"
             cmbSaki_com_member_id.DisplayMember = "DISPLAY_MEMBER"
 
-            Dim DtCntl1 As DataTable = T070MemberHndlngPlcLnkageDic.GetMemberUserList(True)
+            Dim DtCntl1 As DataTable = T070MemberHndlngPlcLnkageDic.GetMemberUserList()
             Dim Dr1 As DataRow = DtCntl1.NewRow
             cmbSaki_com_member_id.DataSource = DtCntl1
 

@@ -18,6 +18,20 @@ Public Class BizCommon
     Public Enum GETKIND
         NOMAL = 0
         BIZ32 = 1
+        ' Kinds the callers pass that have no rule of their own: each works as NOMAL.
+        Normal = NOMAL
+        SHUBETSU = NOMAL
+        KBN = NOMAL
+        Update = NOMAL
+        Unchin = NOMAL
+        Sashidashimoto = NOMAL
+        Touroku = NOMAL
+        tsujo = NOMAL
+        daibikiNaraTtuduke = NOMAL
+        daibiki_sbt = NOMAL
+        scheduled_delivery_date = NOMAL
+        FIND = NOMAL
+        INSERT = NOMAL
     End Enum
 
 

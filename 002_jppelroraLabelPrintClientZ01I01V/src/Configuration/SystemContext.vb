@@ -182,6 +182,9 @@ Namespace Configuration
             End Set
         End Property
 
+        '住所チェック除外フラグ（True のとき住所と郵便番号の整合チェックを行わない）
+        Public Shared Property AddressExcludeFlg As Boolean
+
         Public Shared Property SysInfo As SysSettings
             Get
                 Return _sysInfo
@@ -350,7 +353,7 @@ Namespace Configuration
             Dim dr As Boolean = False
             row = Nothing
             row = Entity.T070MemberDic.GetCurrentComMemberInfo()
-            If row IsNot Nothing Then
+            If row Is Nothing Then
                 row = Entity.T070MemberDic.GetCurrentComMemberInfoPrev()
             End If
 

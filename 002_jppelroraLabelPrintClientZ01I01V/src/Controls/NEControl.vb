@@ -12,6 +12,18 @@ Namespace Controls
         Key     '検索キー項目（キーや検索条件など）
         Detail  '詳細項目（検索結果一覧など）
         Command '実行ボタン類（登録、更新、キャンセルなど）
+        '以下は画面定義で使われている名前
+        A
+        F
+        FirstGroup
+        Group1
+        Group2
+        Key00
+        Negative
+        Number
+        SubGroup
+        tmplateGroup
+        unknownGroup
     End Enum
 
     Public Interface IControlEx
@@ -21,6 +33,8 @@ Namespace Controls
         Property Group() As GroupKey
 
         Property GuideText() As String
+
+        Property Value() As Object
 
         ReadOnly Property CanGotFocus() As Boolean
 
@@ -36,6 +50,16 @@ Namespace Controls
         YYMMDD = 3
         YYYYMM = 4
         YYMM = 5
+        '以下は画面定義で使われている名前（いずれも年月日）
+        NH_yyyyMMdd = YYYYMMDD
+        YearMonthDay = YYYYMMDD
+        DateTime = YYYYMMDD
+        DateFormat = YYYYMMDD
+        Day = YYYYMMDD
+        Type2 = YYYYMMDD
+        DateType = YYYYMMDD
+        YMD = YYYYMMDD
+        yymd = YYYYMMDD
     End Enum
 
 End Namespace

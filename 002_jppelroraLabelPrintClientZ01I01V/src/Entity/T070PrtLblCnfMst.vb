@@ -576,6 +576,9 @@ Namespace Entity
                 sb.AppendLine(", label.yupac_golf_shitei_kbn")
                 sb.AppendLine(", label.yupac_ski_shitei_kbn")
                 sb.AppendLine(", label.yupac_hagaki_shitei_kbn")
+                sb.AppendLine(", label.convenience_uketori_kbn")
+                sb.AppendLine(", label.ittai_picking_kbn")
+                sb.AppendLine(", label.ittai_paid_kbn")
                 sb.AppendLine(" FROM ")
                 sb.AppendLine(" T070PrtLblCnfMst AS label ")
                 '外部結合は"on"を入れる必要がある

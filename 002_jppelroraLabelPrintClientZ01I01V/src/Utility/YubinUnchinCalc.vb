@@ -70,6 +70,14 @@ Namespace Utility
         ''' 代引き品代金額
         ''' </summary>
         Public Property daibiki_shinadai_kingaku() As Integer
+        ''' <summary>
+        ''' 厚さ種別（ゆうパケットのみ）
+        ''' </summary>
+        Public Property atsusa_sbt() As String
+        ''' <summary>
+        ''' 定形外規格外フラグ（1：規格外）
+        ''' </summary>
+        Public Property teikeigaikikakugai_flg() As String
 
     End Class
 
@@ -94,6 +102,7 @@ Namespace Utility
         Private _daibiki_hikikae_amn As Integer
         Private _sonota_amn As Integer
         Private _ryosyu_amn As Integer
+        Private _sikichi_jyuryo_amn As Integer
         ''' <summary>
         ''' Result starts False and changes only through its Protected Friend setter.
         ''' </summary>
@@ -218,6 +227,17 @@ Namespace Utility
             End Get
             Friend Set(ByVal Value As Integer)
                 _ryosyu_amn = Value
+            End Set
+        End Property
+        ''' <summary>
+        ''' 閾値重量（料金を決めた重量帯の上限：g）
+        ''' </summary>
+        Public Property sikichi_jyuryo_amn As Integer
+            Get
+                Return _sikichi_jyuryo_amn
+            End Get
+            Friend Set(ByVal Value As Integer)
+                _sikichi_jyuryo_amn = Value
             End Set
         End Property
 

@@ -207,14 +207,14 @@ Namespace Global.jp.pelrora.LabelPrintClient.H02P01V01
                     With Ucl420107H02P01V01_Value_041
                         'ミナ速区分が有りの場合郵便番号にはゼロエラーを出さない
                         If .txtTodoke_kokyaku_zip.Enabled = True And CType(.txtTodoke_kokyaku_zip, MaskedTextBox).Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
-                            .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ClearMessageOcurresError))
+                            .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCheckError))
                             Return False
                         End If
 
                         ' A code of fewer than three digits gets its own deferred message;
                         ' "12_-____" reduces to "12" and fails.
                         If .txtTodoke_kokyaku_zip.Enabled = True And CType(.txtTodoke_kokyaku_zip, MaskedTextBox).Text.Trim.Replace("-", "").Replace("_", "").Length < 3 Then
-                            .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ClearZipCodeErrorMessage))
+                            .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipDigitError))
                             Return False
                         End If
                         Dim zip As String = String.Empty
@@ -916,12 +916,12 @@ Namespace Global.jp.pelrora.LabelPrintClient.H02P01V01
                 Case Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Id
                     With Ucl420107H02P01V01_Value_051
                         If .txtGoirai_kokyaku_zip.Enabled = True And CType(.txtGoirai_kokyaku_zip, MaskedTextBox).Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
-                            .txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ClearMessageOcurresErrorGoirai))
+                            .txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf ShowZipCheckError2))
                             Return False
                         End If
 
                         If .txtGoirai_kokyaku_zip.Enabled = True And CType(.txtGoirai_kokyaku_zip, MaskedTextBox).Text.Trim.Replace("-", "").Replace("_", "").Length < 3 And Not CType(.txtGoirai_kokyaku_zip, MaskedTextBox).Text.Trim.Replace("-", "").Replace("_", "") = "" Then
-                            Ucl420107H02P01V01_Value_051.BeginInvoke(New MethodInvoker(AddressOf ClearMessageOcurresErrorGoiraiZip))
+                            Ucl420107H02P01V01_Value_051.BeginInvoke(New MethodInvoker(AddressOf ShowZipDigitError2))
                             Return False
                         End If
 
