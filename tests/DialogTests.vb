@@ -355,6 +355,7 @@ Public Class DialogTests
         form.Kokyaku_goirai_sbt = True
         form.Kokyaku_key_cd = "T-M11Z"
         form.Kokyaku1_nm = "郵便番号　自動"
+        form.Kokyaku_zip = "___-____"           ' what the screen's empty zip field holds
         form.Kokyaku_adr1 = "東京都千代田区丸の内"
         Dim dt As New DataTable
         Try

@@ -10,9 +10,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 Public Class FreightTests
 
     Public Sub New()
-        SystemContext.SysInfo = New SysSettings With {.SQLType = 1, .ServerName = "127.0.0.1", .PortNo = 54329,
-                                                      .DatabaseName = "labelprint", .UserID = "labelprint", .Password = ""}
-        ConnectionUtility.SetSqlServerProperty()
+        TestDb.Initialize()
     End Sub
 
     ''' <summary>東京都から、60サイズ、元払、割引・割増なし（画面が組むのと同じ値）</summary>

@@ -24,18 +24,13 @@ Public Class PrintTests
     Private ReadOnly m_CenterFolder As String = Path.Combine(Path.GetTempPath(), "PrintTests_center_" & Guid.NewGuid().ToString("N"))
     Private ReadOnly m_Center As CenterServer.Server
     Private ReadOnly m_Inserted As New List(Of String)
+    Private ReadOnly m_SavedSettings As String()
 
     Public Sub New()
-        SystemContext.SysInfo = New SysSettings With {.SQLType = 1, .ServerName = "127.0.0.1", .PortNo = 54329,
-                                                      .DatabaseName = "labelprint", .UserID = "labelprint", .Password = "",
-                                                      .CenterAddress = CENTER_ADDRESS, .PrintOutputFolder = m_OutputFolder}
-        ConnectionUtility.SetSqlServerProperty()
-        ConnectionUtility.SetSqlServerPropertyAlone()
-        If SystemContext.MemberDic Is Nothing Then SystemContext.MemberDic = New T070MemberDicSettings()
-        SystemContext.ComMemberID = "001     "
-        SystemContext.ComPcID = "001 "
-        SystemContext.LoginGroupID = "001".PadRight(30)
-        SystemContext.LoginUserID = "usr".PadRight(30)
+        TestDb.Initialize()
+        m_SavedSettings = {SystemContext.SysInfo.CenterAddress, SystemContext.SysInfo.PrintOutputFolder}
+        SystemContext.SysInfo.CenterAddress = CENTER_ADDRESS
+        SystemContext.SysInfo.PrintOutputFolder = m_OutputFolder
         m_Center = New CenterServer.Server(CENTER_ADDRESS, m_CenterFolder)
         m_Center.Start()
         DeleteErrorFiles()
@@ -43,6 +38,8 @@ Public Class PrintTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         m_Center.Stop()
+        SystemContext.SysInfo.CenterAddress = m_SavedSettings(0)
+        SystemContext.SysInfo.PrintOutputFolder = m_SavedSettings(1)
         Queue()
         Dim ent As New T070DpcPlnTrxHer
         Dim dAccess As DataAccess = DataAccess.GetInstance()

@@ -14,14 +14,7 @@ Public Class TrxEntityTests
     Private Const MAIN_PG_ID As String = "420107H02P01V01"
 
     Public Sub New()
-        SystemContext.SysInfo = New SysSettings With {.SQLType = 1, .ServerName = "127.0.0.1", .PortNo = 54329,
-                                                      .DatabaseName = "labelprint", .UserID = "labelprint", .Password = ""}
-        ConnectionUtility.SetSqlServerProperty()
-        ConnectionUtility.SetSqlServerPropertyAlone()
-        SystemContext.ComMemberID = "001     "
-        SystemContext.ComPcID = "001 "
-        SystemContext.LoginGroupID = "001".PadRight(30)
-        SystemContext.LoginUserID = "usr".PadRight(30)
+        TestDb.Initialize()
     End Sub
 
     ''' <summary>A record as the register job builds it: values in each of the three head parts and two lines.</summary>

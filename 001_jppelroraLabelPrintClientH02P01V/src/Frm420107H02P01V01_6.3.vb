@@ -56,6 +56,10 @@ Partial Public Class Frm420107H02P01V01_6
             If Me.cmbTemplate.Items.Count > 0 Then
                 cmbTemplate.SelectedIndex = 0
             End If
+            'デフォルトテンプレートがあれば選択して適用する（テンプレート選択のチェックと同じ処理）
+            Dim defaultTemplateNo As String = String.Empty
+            service.InitializeDefaultTemplateNo(Me.cmbTemplate, "06", defaultTemplateNo)
+            If Not String.IsNullOrEmpty(defaultTemplateNo) Then CheckItem(cmbTemplate)
 
         End If
 

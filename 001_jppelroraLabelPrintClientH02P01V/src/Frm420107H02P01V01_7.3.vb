@@ -220,6 +220,7 @@ Partial Public Class Frm420107H02P01V01_7
                 'テンプレートデータがあった場合
                 '初期値設定
                 Me.SetDefaultDetailData()
+                fnc.SetShitenRennkeiDisp()
             End If
 
             '初期値設定

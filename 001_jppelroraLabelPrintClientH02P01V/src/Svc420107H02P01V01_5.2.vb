@@ -54,10 +54,11 @@ Partial Public Class Svc420107H02P01V01_5
                       Core.ReplaceNullValueAsString(row.Item("moto_pc_id"), "").Trim(), _
                       Core.ReplaceNullValueAsString(row.Item("moto_login_user_id"), "").Trim())
         '先担当者/先PC/先ログイン
+        ' The ids keep their padding: GetMemberUserList builds VALUE_MEMBER from the padded columns.
         CType(Me.m_form.Ucl420107H02P01V01_Value_11_011.cmbSaki_com_member_id, ListControl).SelectedValue = String.Format("{0},{1},{2}", _
-                       Core.ReplaceNullValueAsString(row.Item("saki_com_member_id"), "").Trim(), _
-                       Core.ReplaceNullValueAsString(row.Item("saki_com_pc_id"), "").Trim(), _
-                       Core.ReplaceNullValueAsString(row.Item("saki_login_user_id"), "").Trim())
+                       Core.ReplaceNullValueAsString(row.Item("saki_com_member_id"), ""), _
+                       Core.ReplaceNullValueAsString(row.Item("saki_com_pc_id"), ""), _
+                       Core.ReplaceNullValueAsString(row.Item("saki_login_user_id"), ""))
 
         '集荷希望区分　
         With Me.m_form.Ucl420107H02P01V01_Value_11_011

@@ -259,11 +259,12 @@ Public Class Svc420107H02P01V01_6
 
         '配達先
         With m_form.Ucl420107H02P01V01_Value_11_011
-            .cmbSaki_com_member_id.SelectedValue = Utility.Core.ReplaceNullValueAsString(drHead("saki_com_member_id"), "").Trim + _
+            ' The ids keep their padding: GetMemberUserList builds VALUE_MEMBER from the padded columns.
+            .cmbSaki_com_member_id.SelectedValue = Utility.Core.ReplaceNullValueAsString(drHead("saki_com_member_id"), "") + _
                                                     "," + _
-                                                   Utility.Core.ReplaceNullValueAsString(drHead("saki_com_pc_id"), "").Trim + _
+                                                   Utility.Core.ReplaceNullValueAsString(drHead("saki_com_pc_id"), "") + _
                                                     "," + _
-                                                   Utility.Core.ReplaceNullValueAsString(drHead("saki_login_user_id"), "").Trim
+                                                   Utility.Core.ReplaceNullValueAsString(drHead("saki_login_user_id"), "")
 
             ' Any value other than "1" leaves the box unchecked. GetData writes "2" for unchecked,
             ' so a stored "0" or blank is saved back as "2".

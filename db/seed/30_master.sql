@@ -42,6 +42,7 @@ INSERT INTO T070CodMst (syscode1, code_no, code_nm, code_ryaku_nm, sort_no) VALU
     ('商品厚さ区分', '1', '厚さ1cm以内', NULL, 1),
     ('商品厚さ区分', '2', '厚さ2cm以内', NULL, 2),
     ('商品厚さ区分', '3', '厚さ3cm以内', NULL, 3),
+    ('商品厚さ区分', '99', '規格外', NULL, 4),
     ('配達時間帯区分', '01', '午前中', NULL, 1),
     ('配達時間帯区分', '02', '12時頃～14時頃', NULL, 2),
     ('配達時間帯区分', '03', '14時頃～16時頃', NULL, 3),
@@ -57,6 +58,7 @@ INSERT INTO T070CodMst (syscode1, code_no, code_nm, code_ryaku_nm, sort_no) VALU
     ('集荷時間帯区分', '01', '午前中', NULL, 1),
     ('集荷時間帯区分', '02', '13時～15時', NULL, 2),
     ('集荷時間帯区分', '03', '15時～17時', NULL, 3),
+    ('レジャー区分', '0', 'なし', NULL, 0),
     ('レジャー区分', '1', 'ゴルフ', NULL, 1),
     ('レジャー区分', '2', 'スキー', NULL, 2),
     ('セット商品名ラベル印字区分', '0', '印字しない', NULL, 1),
@@ -116,6 +118,7 @@ INSERT INTO T070SigStgMst (SYS_CODE_ID, CODE_NO, CODE_NM, CONSTANT01, CONSTANT02
     ('65', '1', '厚さ1cm以内', '1', NULL, NULL, NULL, 1),
     ('65', '2', '厚さ2cm以内', '2', NULL, NULL, NULL, 2),
     ('65', '3', '厚さ3cm以内', '3', NULL, NULL, NULL, 3),
+    ('65', '99', '規格外', '99', NULL, NULL, NULL, 4),
     ('68', '1', 'ゆうメールまとめ', '201', NULL, NULL, NULL, 1);
 
 -- システム制御（自動印刷・電話番号での検索・未登録コードの登録案内をすべて使う）

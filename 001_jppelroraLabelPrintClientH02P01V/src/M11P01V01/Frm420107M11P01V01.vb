@@ -126,12 +126,13 @@ Namespace Global.jp.pelrora.LabelPrintClient.M11P01V01
         End Property
         Private m_Keisho_kbn As String = String.Empty
 
+        ''' <summary>郵便番号（画面の入力欄のハイフンと空き桁の "_" は除いて受け取る）</summary>
         Public Property Kokyaku_zip As String
             Get
                 Return txtKokyaku_zip.Text
             End Get
             Set(ByVal value As String)
-                txtKokyaku_zip.Text = value
+                txtKokyaku_zip.Text = DBHelper.GetString(value).Replace("-", "").Replace("_", "").Trim
             End Set
         End Property
 

@@ -31,8 +31,8 @@ Namespace Entity
         ''' <param name="days">送達日数</param>
         ''' <param name="jikantai">到着の時間帯</param>
         ''' <param name="biko">備考</param>
-        ''' <param name="errors">"0"：差出の郵便番号が無い、"1"：届け先の郵便番号が無い</param>
-        ''' <returns>送達日数が分かり、配達指定日に間に合えば True</returns>
+        ''' <param name="errors">"0"：配達指定日に間に合う、"1"：プレー・搭乗日に間に合う（指定が無い・郵便番号が無いときも True）</param>
+        ''' <returns>送達日数が分かり、配達指定日とプレー・搭乗日に間に合えば True</returns>
         Public Shared Function GetDeliveryDays(ByVal fromZipCd As String, ByVal toZipCd As String, ByVal haisoYoteiDate As String, _
                                                ByVal AmPmKbn As String, ByVal haitatsushiteiDate As String, _
                                                ByVal haitatsushiteiZonKubun As String, ByVal PlayDate As String, ByVal PlayTime As String, _
@@ -42,8 +42,8 @@ Namespace Entity
                                                ByRef biko As String, ByRef errors As Hashtable) As Boolean
             Dim fromPfcCod As String = GetPfcCod(fromZipCd)
             Dim toPfcCod As String = GetPfcCod(toZipCd)
-            errors("0") = (fromPfcCod = String.Empty)
-            errors("1") = (toPfcCod = String.Empty)
+            errors("0") = True
+            errors("1") = True
             If fromPfcCod = String.Empty OrElse toPfcCod = String.Empty Then
                 Return False
             End If
@@ -64,15 +64,15 @@ Namespace Entity
             jikantai = Byd.Connection.DBHelper.GetString(row("ArvTimBndNme"))
             biko = Byd.Connection.DBHelper.GetString(row("BikNme"))
 
-            ' 配達指定日は、発送予定日に送達日数を足した日より前にはできない
+            ' 配達指定日・プレー・搭乗日は、発送予定日に送達日数を足した日より前にはできない
             Dim shiteiDate As Date
+            Dim playYmd As Date
             Dim yoteiDate As Date
-            If ParseYmd(haitatsushiteiDate, shiteiDate) AndAlso ParseYmd(haisoYoteiDate, yoteiDate) Then
-                If shiteiDate < yoteiDate.AddDays(days) Then
-                    Return False
-                End If
+            If ParseYmd(haisoYoteiDate, yoteiDate) Then
+                errors("0") = Not (ParseYmd(haitatsushiteiDate, shiteiDate) AndAlso shiteiDate < yoteiDate.AddDays(days))
+                errors("1") = Not (ParseYmd(PlayDate, playYmd) AndAlso playYmd < yoteiDate.AddDays(days))
             End If
-            Return True
+            Return CBool(errors("0")) AndAlso CBool(errors("1"))
         End Function
 
         ''' <summary>

@@ -366,6 +366,7 @@ Namespace Entity
 
             _sql.Append("select")
             _sql.Append("  office.OBsPslNum as postalcode")
+            _sql.Append(" ,office.OBsNme as sashidasiten")
             _sql.Append(" from ")
             _sql.Append("(")
             _sql.Append("T021Office as office")

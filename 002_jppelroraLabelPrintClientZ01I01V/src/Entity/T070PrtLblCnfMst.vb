@@ -753,6 +753,13 @@ Namespace Entity
                         command.Close()
                     End Try
                 End Using
+                ' 差出人の顧客コード（上で取得したもの）を各行に持たせる（R-PS 連携画面の SetBiz32 が読む）
+                For Each codeName As String In New String() {"EntCod", "BesCod", "Dep001Cod", "Dep002Cod"}
+                    dt.Columns.Add(codeName, GetType(String))
+                Next
+                For Each row As DataRow In dt.Rows
+                    row("EntCod") = rep_ent_cod : row("BesCod") = rep_bes_cod : row("Dep001Cod") = rep_dep001_cod : row("Dep002Cod") = rep_dep002_cod
+                Next
 
                 Return dt
 

@@ -145,7 +145,8 @@ Namespace Forms
                 If ActiveLeaf() Is before AndAlso grid.CanSelect Then grid.Select()
                 Return False
             End If
-            For row As Integer = 1 To grid.Rows.Count - 1
+            ' 行の追加を許すときの末尾の入力用の空行は明細ではないのでチェックしない
+            For row As Integer = 1 To grid.Rows.Count - 1 - If(grid.AllowAddNew, 1, 0)
                 For col As Integer = 0 To grid.Columns.Count - 1
                     If Not CheckGridItem(grid, row, col) Then
                         If ActiveLeaf() Is before Then FocusCell(grid, row, col)
