@@ -652,7 +652,6 @@ Public Class DestScreenTests
         Recipient(form, "txtTodoke_kokyaku1_nm").Text = "新規　顧客"
         Recipient(form, "txtTodoke_kokyaku_adr1").Text = "東京都渋谷区"
         Recipient(form, "txtTodoke_kokyaku_adr2").Text = "渋谷"
-        Dim mode As Object = Nothing
         Using dialogs As New ModalDialogs(Function(f As Form) As DialogResult
                                               If TypeOf f Is M11P01V01.Frm420107M11P01V01 Then
                                                   Find(Of Button)(f, "btnRegist").PerformClick()
@@ -692,7 +691,21 @@ Public Class DestScreenTests
 
 #End Region
 
-#Region "B17 option rules (S7 pickup)"
+#Region "B17 option rules"
+
+    <Fact>
+    Public Sub OptionRules_Screen6_DamageAmountOnlyWithRegisteredMail()
+        Dim form As BaseEntryForm = OpenFilled(6)
+        Dim amount As Control = Find(Of Control)(form, "txtSongaiyosyo_amn")
+        Using dialogs As New ModalDialogs(Function(f As Form) DialogResult.OK)
+            Find(Of RadioButton)(form, "rdoKakitome_security_sbt2").Checked = True
+            Assert.True(amount.Enabled)
+            amount.Text = "10000"
+            Find(Of RadioButton)(form, "rdoKakitome_security_sbt0").Checked = True
+        End Using
+        Assert.False(amount.Enabled)
+        Assert.Equal(String.Empty, amount.Text)
+    End Sub
 
     <Fact>
     Public Sub PickupPartner_Screen7_FillsThePickupAndCopiesItToTheRequester()

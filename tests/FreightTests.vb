@@ -46,6 +46,18 @@ Public Class FreightTests
     End Sub
 
     <Fact>
+    Public Sub YuPack_SenderGivenAsPostOfficeCodes_UsesThatOfficesPrefecture()
+        ' R-PS 連携の支店連携：差出人県地域・市区町村に店所コード（丸の内テスト郵便局 001/00001、東京都）が入る
+        Dim param As YuPackUnchinParameter = YuPack("47201001000")
+        param.sashidashi_ken_jis = "001"
+        param.sashidashi_shiku_jis = "00001"
+
+        Dim result As YuPackUnchinResult = UnchinCalculator.CalculateUnchin(param)
+
+        Assert.Equal(1430, result.Ryosyu_amn)
+    End Sub
+
+    <Fact>
     Public Sub YuPack_DestinationWithoutJisCodeCannotBeCalculated()
         Assert.False(UnchinCalculator.CalculateUnchin(YuPack(String.Empty)).Result)
     End Sub
