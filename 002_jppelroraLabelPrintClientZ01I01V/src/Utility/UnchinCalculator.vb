@@ -49,14 +49,13 @@ Namespace Utility
             End If
 
             ' 差出地と届け先の都道府県から運賃帯を決め、サイズの帯の基本運賃を引く
-            Dim rate As DataTable = SelectYuPackRate(Strings.Left(If(param.sashidashi_ken_jis, String.Empty).Trim(), 2), _
-                                                     Strings.Left(If(param.todoke_jis_cd, String.Empty).Trim(), 2), size)
+            Dim todokeKen As String = Strings.Left(If(param.todoke_jis_cd, String.Empty).Trim(), 2)
+            Dim rate As DataTable = SelectYuPackRate(Strings.Left(If(param.sashidashi_ken_jis, String.Empty).Trim(), 2), todokeKen, size)
             If rate.Rows.Count = 0 Then
                 ' 支店連携（R-PS 連携画面）では差出人県地域・市区町村に郵便局の店所コードが入る：その局の都道府県で引く
                 Dim office As DataTable = New Entity.T021Office().GetT021OfficeData(param.sashidashi_ken_jis, param.sashidashi_shiku_jis)
                 If office.Rows.Count > 0 Then
-                    rate = SelectYuPackRate(office.Rows(0)("AllPfcCod").ToString().Trim(), _
-                                            Strings.Left(If(param.todoke_jis_cd, String.Empty).Trim(), 2), size)
+                    rate = SelectYuPackRate(office.Rows(0)("AllPfcCod").ToString().Trim(), todokeKen, size)
                 End If
             End If
             If rate.Rows.Count = 0 Then
