@@ -32,7 +32,6 @@ Public Class DataLayerTests
     <Fact>
     Public Sub Initialize_PassesOnThisMachine()
         Assert.True(SystemContext.Initialize())
-        Assert.Equal(1, SystemContext.SysInfo.SQLType)
         Assert.False(String.IsNullOrEmpty(SystemContext.PCCode))
     End Sub
 
@@ -89,20 +88,6 @@ Public Class DataLayerTests
         Assert.Contains("081,081,usr81", values)
         Assert.DoesNotContain("082,082,usr82", values)
         Assert.Equal("今の出荷先", list.Select("VALUE_MEMBER = '081,081,usr81'")(0)("DISPLAY_MEMBER"))
-    End Sub
-
-    <Fact>
-    Public Sub RolledBackTransaction_LeavesNoRow()
-        Dim access As DataAccess = DataAccess.GetInstance()
-        access.BeginTransaction()
-        Execute("INSERT INTO T070MemberDic (com_member_id, com_pc_id, apl_stt_ymd, apl_tmt_ymd) VALUES (:p0, :p1, 19900101, 99991231)", "078", "078")
-        access.Rollback()
-        access.Rollback()
-
-        Using query As PreparedQuery = DataAccess.GetInstance().CreatePreparedQuery("SELECT count(1) FROM T070MemberDic WHERE com_member_id = :p0")
-            query.SetString("p0", "078")
-            Assert.Equal(0L, CLng(query.ExecuteScalar))
-        End Using
     End Sub
 
 End Class

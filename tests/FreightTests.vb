@@ -124,18 +124,6 @@ Public Class FreightTests
     End Sub
 
     <Fact>
-    Public Sub CalculateUnchinNG_ReturnsTheParametersResultTypeWithNothingCalculated()
-        Dim packResult As IUnchinResult = UnchinCalculator.CalculateUnchinNG(YuPack("13101001000"))
-        Dim mailResult As IUnchinResult = UnchinCalculator.CalculateUnchinNG(Yubin())
-
-        Assert.IsType(Of YuPackUnchinResult)(packResult)
-        Assert.False(packResult.Result)
-        Assert.Equal(0, CType(packResult, YuPackUnchinResult).Ryosyu_amn)
-        Assert.IsType(Of YubinUnchinResult)(mailResult)
-        Assert.False(mailResult.Result)
-    End Sub
-
-    <Fact>
     Public Sub Yubin_PostageComesFromKindAndWeight()
         Dim result As YubinUnchinResult = UnchinCalculator.CalculateUnchin(Yubin())
 

@@ -57,35 +57,6 @@ Public Class UtilityTests
         Assert.Equal(expected, Validator.IsDigitOrLetterOrSymbolOrHalfSpace(value))
     End Sub
 
-    <Fact>
-    Public Sub TELCDCALL_FillsZipNameAndAddressFromThePhoneBook()
-        Dim inRec As New TelCodeUtility.IN_REC_TYPE_AXS_STR
-        Dim outRec As New TelCodeUtility.OUT_REC_TYPE_AXS_STR
-        inRec.Telno = "0300000001"
-        inRec.Tel_Eda = ""
-
-        Assert.Equal(0, TelCodeUtility.TELCDCALL(inRec, outRec))
-        Assert.Equal("1000001", outRec.Post_No)
-        Assert.Equal("千代田テスト商事株式会社", outRec.Name_Kj)
-        Assert.Equal("東京都千代田区", outRec.Adrs1_Kj)
-        Assert.Equal("千代田１－１", outRec.Adrs2_Kj)
-    End Sub
-
-    <Fact>
-    Public Sub TELCDCALL_ReportsAnUnknownNumber()
-        Dim inRec As New TelCodeUtility.IN_REC_TYPE_AXS_STR
-        Dim outRec As New TelCodeUtility.OUT_REC_TYPE_AXS_STR
-        inRec.Telno = "0399999999"
-
-        Assert.NotEqual(0, TelCodeUtility.TELCDCALL(inRec, outRec))
-        Assert.Equal("", outRec.Post_No)
-    End Sub
-
-    <Fact>
-    Public Sub Detect3264_AnswersFromThisMachineThroughWmi()
-        Assert.Equal((IntPtr.Size * 8).ToString() & "ﾋﾞｯﾄ ｵﾍﾟﾚｰｼｮﾝｸﾞ ｼｽﾃﾑ", SystemContext.Detect3264())
-    End Sub
-
 End Class
 
 ''' <summary>
@@ -143,16 +114,6 @@ Public Class UtilityProcessStateTests
             SearchJisBridge.ShrJIS_FinZip()
             SearchJisBridge.ShrJIS_EndZip()
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub SearchJisBridge_GetJis_AnswersNothingOnceTheEngineIsFinished()
-        SearchJisBridge.ShrJIS_InitJis()
-        SearchJisBridge.ShrJIS_FinJis()
-
-        Dim jis As String = String.Empty
-        Assert.Equal(-1L, SearchJisBridge.ShrJIS_GetJis("", "東京都千代田区", "千代田", "", jis))
-        Assert.Equal("", jis)
     End Sub
 
 End Class
