@@ -286,6 +286,21 @@ Public Class MailScreenTests
         Assert.Equal("1", DBHelper.GetString(Rows("SELECT kanri_no FROM T070Numbering WHERE kanri_cd = '009'").Rows(0)("kanri_no")))
     End Sub
 
+    <Fact>
+    Public Sub S4_Register_WithASetProduct_WritesOneDetailPerComponentWithItsRemarks()
+        Dim form = Open(Screen("04"))
+        PickTemplate(form)
+        FillRecipient(form)
+        ChooseIn(Of Z01I01V01.SubNameSelForm)(Field(form, "btnSetshohin_cd"), "code", "SET01")
+
+        Dim seen = Click(Field(form, "btnSubmit"), DialogResult.OK, DialogResult.OK)
+
+        Assert.Contains("情報: " & Registered, seen)
+        Dim kanri_no As String = DBHelper.GetString(Assert.Single(Shipments("04").Rows.Cast(Of DataRow)())("kanri_no")).Trim
+        Dim details As DataTable = Rows("SELECT shohin_cd, shohin_biko01 FROM T070DpcPlnTrxBDw WHERE kanri_no = :p0 ORDER BY meisai_no", kanri_no)
+        Assert.Equal({"S001 商品備考Ａ", "S002 商品備考Ｂ"}, details.Rows.Cast(Of DataRow)().Select(Function(r) DBHelper.GetString(r("shohin_cd")).Trim & " " & DBHelper.GetString(r("shohin_biko01")).Trim).ToArray())
+    End Sub
+
     <Theory>
     <InlineData("02")>
     <InlineData("04")>
