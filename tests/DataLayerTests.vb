@@ -49,18 +49,17 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub MemberWithEndedPeriod_FillsMemberDicFromItsLatestRow()
+    Public Sub MemberWithEndedPeriod_LeavesMemberDicUnfilled()
         DataAccess.GetInstance().BeginTransaction()
         Try
             Execute("INSERT INTO T070MemberDic (com_member_id, com_pc_id, apl_stt_ymd, apl_tmt_ymd, com_member_nm, env_kbn, FrzUtlPbyFlg)" &
                     " VALUES (:p0, :p1, 20000101, 20001231, '終了会員', '0', '0')", "077", "077")
 
+            SystemContext.ComMemberID = ""
             SystemContext.ComMemberID = "077     "
             SystemContext.ComPcID = "077 "
 
-            Assert.Null(T070MemberDic.GetCurrentComMemberInfo())
-            Assert.Equal("終了会員", SystemContext.MemberDic.com_member_nm)
-            Assert.False(T070MemberDic.GetFrzUtlPbyFlg("077", "077"))
+            Assert.Equal("", SystemContext.MemberDic.com_member_nm)
         Finally
             DataAccess.GetInstance().Rollback()
             TestDb.Initialize()

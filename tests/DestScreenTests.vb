@@ -622,6 +622,16 @@ Public Class DestScreenTests
     End Sub
 
     <Fact>
+    Public Sub ZipCheck_Screen5_EmptyRecipientZip_IsRefused()
+        Dim form As BaseEntryForm = Open(5)
+        LeaveField(form, Find(Of Control)(form, "cmbTemplate"))
+        Using dialogs As New ModalDialogs(DialogResult.OK)
+            LeaveField(form, Recipient(form, "txtTodoke_kokyaku_zip"))
+            Assert.Equal("エラー: 郵便番号が入力されていません。", Assert.Single(dialogs.Seen))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AutoFill_Screen7_UnknownZip_IsRefused()
         Dim form As BaseEntryForm = Open(7)
         LeaveField(form, Find(Of Control)(form, "cmbTemplate"))

@@ -301,17 +301,17 @@ Partial Public Class Frm420107H02P01V01_5
                 With Me.Ucl420107H02P01V01_Value_041
                     ' Hyphens and the default '_' prompt character are stripped before measuring.
                     ' An enabled box with no digits, or with 1 to 2 digits, keeps focus through
-                    ' a posted focus change. A disabled box skips both tests and goes on to the
+                    ' different handlers. A disabled box skips both tests and goes on to the
                     ' sorting update.
                     If (CType(.txtTodoke_kokyaku_zip, MaskedTextBox)).Enabled And _
                     (CType(.txtTodoke_kokyaku_zip, MaskedTextBox)).Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
                         ' BeginInvoke posts the focus change to run after the current event
                         ' handling has finished, rather than in the middle of it.
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf Me.Ucl420107H02P01V01_Value_041.txtTodoke_kokyaku_zip.Focus))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf focusTodoke_kokyaku_zip))
                         Return False
                     ElseIf (CType(.txtTodoke_kokyaku_zip, MaskedTextBox)).Enabled And _
                     (CType(.txtTodoke_kokyaku_zip, MaskedTextBox)).Text.Trim.Replace("-", "").Replace("_", "").Length < 3 Then
-                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf Me.Ucl420107H02P01V01_Value_041.txtTodoke_kokyaku_zip.Focus))
+                        .txtTodoke_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf focusTodoke_kokyaku_zip_check))
                         Return False
                     Else
 
@@ -1061,13 +1061,13 @@ Partial Public Class Frm420107H02P01V01_5
                 If (CType(Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip, MaskedTextBox)).Enabled And _
                     (CType(Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip, MaskedTextBox)).Text.Trim.Replace("-", "").Replace("_", "") = String.Empty Then
                     ' An enabled box with no digits keeps focus here; 1 to 2 digits keep it
-                    ' the same way.
-                    Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Focus))
+                    ' through the other handler.
+                    Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf focusGoirai_kokyaku_zip))
                     Return False
                 ElseIf (CType(Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip, MaskedTextBox)).Enabled And _
                     (CType(Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip, MaskedTextBox)).Text.Trim.Replace("-", "").Replace("_", "").Length < 3 And _
                     (CType(Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip, MaskedTextBox)).Text.Trim.Replace("-", "").Replace("_", "") <> "" Then
-                    Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Focus))
+                    Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.BeginInvoke(New MethodInvoker(AddressOf focusGoirai_kokyaku_zip_check))
                     Return False
                 End If
                 'add 20110726    ご依頼主郵便番号からJIS宛所局コードの取得 start

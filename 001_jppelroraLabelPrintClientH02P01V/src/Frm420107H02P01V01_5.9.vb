@@ -366,4 +366,24 @@ Partial Public Class Frm420107H02P01V01_5
 
     End Sub
 
+    Private Sub focusTodoke_kokyaku_zip()
+        MessageBox.Show(MessageManger.GetMessage("E0742019030", "郵便番号"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Me.Ucl420107H02P01V01_Value_041.txtTodoke_kokyaku_zip.Focus()
+    End Sub
+
+    Private Sub focusTodoke_kokyaku_zip_check()
+        MessageBox.Show(MessageManger.GetMessage("E0742019041", "郵便番号", "3"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Me.Ucl420107H02P01V01_Value_041.txtTodoke_kokyaku_zip.Focus()
+    End Sub
+
+    Private Sub focusGoirai_kokyaku_zip()
+        MessageBox.Show(MessageManger.GetMessage("E0742019030", "郵便番号"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Focus()
+    End Sub
+
+    Private Sub focusGoirai_kokyaku_zip_check()
+        MessageBox.Show(MessageManger.GetMessage("E0742019041", "郵便番号", "3"), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Me.Ucl420107H02P01V01_Value_051.txtGoirai_kokyaku_zip.Focus()
+    End Sub
+
 End Class

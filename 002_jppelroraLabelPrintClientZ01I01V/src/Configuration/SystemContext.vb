@@ -353,7 +353,7 @@ Namespace Configuration
             Dim dr As Boolean = False
             row = Nothing
             row = Entity.T070MemberDic.GetCurrentComMemberInfo()
-            If row Is Nothing Then
+            If row IsNot Nothing Then
                 row = Entity.T070MemberDic.GetCurrentComMemberInfoPrev()
             End If
 
