@@ -107,9 +107,9 @@ Public Class DestScreenTests
         row.Cells("shohin_suryo").Value = quantity
     End Sub
 
-    ''' <summary>Opens the screen, picks its template and fills in what a register needs.</summary>
-    Private Function OpenFilled(ByVal screen As Integer) As BaseEntryForm
-        Dim form As BaseEntryForm = Open(screen)
+    ''' <summary>Opens the screen (or takes the one given), picks its template and fills in what a register needs.</summary>
+    Private Function OpenFilled(ByVal screen As Integer, Optional ByVal form As BaseEntryForm = Nothing) As BaseEntryForm
+        If form Is Nothing Then form = Open(screen)
         LeaveField(form, Find(Of Control)(form, "cmbTemplate"))
         Recipient(form, "txtTodoke_kokyaku_zip").Text = "1000001"
         Recipient(form, "txtTodoke_kokyaku_adr1").Text = "東京都千代田区千代田"
@@ -426,6 +426,18 @@ Public Class DestScreenTests
         Assert.False(Find(Of Button)(form, "btnSubmit").Enabled)
         Assert.True(Find(Of ComboBox)(form, "cmbTemplate").Enabled)
         Assert.Equal("Ｒ－ＰＳ連携ゆうパック標準", Find(Of ComboBox)(form, "cmbTemplate").Text)
+    End Sub
+
+    <Fact>
+    Public Sub Clear_Screen7_TheNextRecordKeepsThePrintType()
+        Dim form As BaseEntryForm = OpenFilled(7)
+        Click(form, "btnClear")
+        OpenFilled(7, form)
+        Using dialogs As New ModalDialogs(Function(f As Form) DialogResult.OK)
+            Click(form, "btnSubmit")
+        End Using
+
+        Assert.Equal("101", DBHelper.GetString(Registered().Rows.Cast(Of DataRow).Single()("print_no")).Trim)
     End Sub
 
     <Fact>

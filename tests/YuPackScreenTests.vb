@@ -290,6 +290,23 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
+    Public Sub B3_S1_TheNextShipmentAfterTheReset_KeepsThePrintTypeAndPrintsItsLabel()
+        Dim form As Form = Open("01")
+        For Each recipient As String In {"C0002", "C0003"}
+            ApplyTemplate(form)
+            Type(form, "txtTodoke_kokyaku_key_cd", recipient)
+            Leave(form, "txtTodoke_kokyaku_key_cd")
+            Type(form, "txtGoirai_kokyaku_key_cd", "C0001")
+            Leave(form, "txtGoirai_kokyaku_key_cd")
+            Click(form, "btnSubmit")
+        Next
+
+        Assert.Equal({"101", "101"}, Shipments().Rows.Cast(Of DataRow)().Select(Function(r) Value(r, "print_no")))
+        Assert.Equal(2, Seen().Count(Function(s) s.StartsWith("送り状印刷")))
+        Assert.Equal(2, Directory.GetFiles(m_OutputFolder, "*.png").Length)
+    End Sub
+
+    <Fact>
     Public Sub B3_S3_RegisterTwoParcels_SavesOneRecordPerParcel_QueuesThemForPaging_AndPrintsBothLabels()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
