@@ -36,7 +36,7 @@ Partial Public Class Frm420107H02P01V01_1
         ' is.
         NowGroup = 2
 
-        If ProcessMode <> MODE_EDIT Then
+        If ProcessMode <> ProcessModeKbn.Modify Then
             Me.fnc.SetGroupStatus(Me.NowGroup)
         End If
 
@@ -63,7 +63,7 @@ Partial Public Class Frm420107H02P01V01_1
 
         ' Only new entries get dates. The reception date is yyyyMMdd text from
         ' SqlHelper.GetNowDate, and the dispatch date field takes the local clock.
-        If ProcessMode = MODE_ADD Then
+        If ProcessMode = ProcessModeKbn.Create Then
             Dim nowDate As Date = SqlHelper.GetNowDate()
             Me.Ucl420107H02P01V01_Value_011.UketsukeDate = nowDate.ToString("yyyyMMdd")
             Me.Ucl420107H02P01V01_Value_011.txtHaisoyoteidd_ymd.Value = DateTime.Now

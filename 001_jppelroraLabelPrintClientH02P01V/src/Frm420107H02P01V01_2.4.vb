@@ -267,7 +267,7 @@ Partial Public Class Frm420107H02P01V01_2
                         ' print number selected. Otherwise the completion message is shown
                         ' instead. An update never prints automatically.
                         If ret = True AndAlso service.IsAutoPrint AndAlso Not printno.Equals(String.Empty) Then ' 自動印字有り
-                            AutoPrint("420107H02P01V01_prt", StartMode.Normal) ' 自動印字
+                            AutoPrint("420107H02P01V01_prt", StartMode._Auto) ' 自動印字
                         ElseIf ret = True Then ' 自動印字無し
                             MessageBox.Show( _
                                 MessageManger.GetMessage("I0742010013", New String() {"発送予定入力データ"}), _
@@ -602,7 +602,7 @@ Partial Public Class Frm420107H02P01V01_2
                         If Me.btnContinuous.Parameter = GetString(ButtonParameter.Continuous) Then
                             '連続確定の場合
                             If service.IsAutoPrint AndAlso Not printno.Equals(String.Empty) Then ' 自動印字有り
-                                AutoPrint("420107H02P01V01_prt", StartMode.Normal) ' 自動印字
+                                AutoPrint("420107H02P01V01_prt", StartMode._Auto) ' 自動印字
                             Else ' 自動印字無し
                                 MessageBox.Show( _
                                              MessageManger.GetMessage("I0742010013", New String() {"発送予定入力データ"}), _
@@ -642,7 +642,7 @@ Partial Public Class Frm420107H02P01V01_2
                             ' IsAutoPrint, and a non-blank print number. And binds before AndAlso,
                             ' so IsAutoPrint is read even when ProcessModeDefault is not 1.
                             If ProcessModeDefault = 1 And service.IsAutoPrint AndAlso Not printno.Equals(String.Empty) Then ' 自動印字有り
-                                AutoPrint("420107H02P01V01_prt", StartMode.Normal) ' 自動印字
+                                AutoPrint("420107H02P01V01_prt", StartMode._Auto) ' 自動印字
                             Else ' 自動印字無し
                                 MessageBox.Show( _
                                              MessageManger.GetMessage("I0742010013", New String() {"発送予定入力データ"}), _

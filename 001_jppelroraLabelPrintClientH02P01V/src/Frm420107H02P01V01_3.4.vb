@@ -190,7 +190,7 @@ Partial Public Class Frm420107H02P01V01_3
                         wResult = service.InsertData()
                         If wResult Then
                             If service.IsAutoPrint AndAlso Not strPrintNo.Equals(String.Empty) Then
-                                AutoPrint("420107H02P01V01_prt", StartMode.Normal)
+                                AutoPrint("420107H02P01V01_prt", StartMode.AUTO)
                             Else
                                 MessageBox.Show(MessageManger.GetMessage("I0742010013", "発送予定入力データ"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End If
@@ -202,7 +202,7 @@ Partial Public Class Frm420107H02P01V01_3
                             ' screen was opened for new entry. Editing an entry opened for change
                             ' just shows the confirmation message.
                             If Me.ProcessModeDefault = 1 AndAlso service.IsAutoPrint AndAlso Not strPrintNo.Equals(String.Empty) Then
-                                AutoPrint("420107H02P01V01_prt", StartMode.Normal)
+                                AutoPrint("420107H02P01V01_prt", StartMode.AUTO)
                             Else
                                 MessageBox.Show(MessageManger.GetMessage("I0742010013", "発送予定入力データ"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End If
@@ -369,7 +369,7 @@ Partial Public Class Frm420107H02P01V01_3
                         Case 1
                             If Me.btnContinuous.Parameter = DBHelper.GetString(ButtonParameter.Continuous) Then
                                 If service.IsAutoPrint AndAlso Not strPrintNo.Equals(String.Empty) Then
-                                    AutoPrint("420107H02P01V01_prt", StartMode.Normal)
+                                    AutoPrint("420107H02P01V01_prt", StartMode.AUTO)
                                 Else
                                     MessageBox.Show(MessageManger.GetMessage("I0742010013", "発送予定入力データ"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End If
@@ -393,7 +393,7 @@ Partial Public Class Frm420107H02P01V01_3
                             If Me.NowPage + 1 = totalPage Then
 
                                 If Me.ProcessModeDefault = 1 And service.IsAutoPrint AndAlso Not strPrintNo.Equals(String.Empty) Then
-                                    AutoPrint("420107H02P01V01_prt", StartMode.Normal)
+                                    AutoPrint("420107H02P01V01_prt", StartMode.AUTO)
                                 Else
                                     MessageBox.Show(MessageManger.GetMessage("I0742010013", "発送予定入力データ"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End If

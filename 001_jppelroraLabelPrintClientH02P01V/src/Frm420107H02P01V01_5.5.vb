@@ -87,7 +87,7 @@ Partial Public Class Frm420107H02P01V01_5
 
         Try
             '処理区分が更新処理の場合
-            If ProcessMode = MODE_EDIT Then
+            If ProcessMode = FORM_PROC_MODE.Update Then
                 'ロック処理
                 Dim errMsg As String = String.Empty
                 ' Only updates take a record lock. The Exit Sub below still passes through
@@ -104,10 +104,10 @@ Partial Public Class Frm420107H02P01V01_5
             ' When confirmation messages are turned off, the save goes ahead without asking.
             If SystemContext.AllowConfirmMsg() Then
                 Select Case Me.ProcessMode
-                    Case MODE_ADD
+                    Case FORM_PROC_MODE.Insert
                         DLMsg = MessageBox.Show(MessageManger.GetMessage("I0742010009", "発送予定入力データ"), "情報",
                                                    MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.OK
-                    Case MODE_EDIT
+                    Case FORM_PROC_MODE.Update
                         DLMsg = MessageBox.Show(MessageManger.GetMessage("I0742010010", "発送予定入力データ"), "情報",
                                                    MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.OK
                 End Select
@@ -121,16 +121,16 @@ Partial Public Class Frm420107H02P01V01_5
                 ' save runs.
                 Dim tresult As Boolean = False
                 Select Case Me.ProcessMode
-                    Case MODE_ADD
+                    Case FORM_PROC_MODE.Insert
                         tresult = service.InsertData()
-                    Case MODE_EDIT
+                    Case FORM_PROC_MODE.Update
                         tresult = service.UpdateData()
                 End Select
 
                 If tresult Then
                     MessageBox.Show(MessageManger.GetMessage("I0742010013", "発送予定入力データ"), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Select Case Me.ProcessMode
-                        Case MODE_ADD
+                        Case FORM_PROC_MODE.Insert
                             ' 連続登録ボタンのパラメータにより処理を切り替える
                             If btnContinuous.Parameter = Byd.Connection.DBHelper.GetString(BaseEntryForm.ButtonParameter.Continuous) Then
                                 service.ClearContinuousView()
@@ -138,16 +138,16 @@ Partial Public Class Frm420107H02P01V01_5
                                 btnNext_Click(Nothing, Nothing)
                                 ' The next record has already been loaded, so later saves update
                                 ' it.
-                                Me.ProcessMode = MODE_EDIT
+                                Me.ProcessMode = FORM_PROC_MODE.Update
 
                             End If
-                        Case MODE_EDIT
+                        Case FORM_PROC_MODE.Update
                             'カウントを取得
                             Dim count As Integer = EntTemplate.SelectDataCnt(SystemContext.MachineId)
                             ' NowPage counts from zero. With 5 records, saving page 4 means the
                             ' last one was saved, so the screen switches to new entry.
                             If NowPage + 1 = count Then
-                                Me.ProcessMode = MODE_ADD
+                                Me.ProcessMode = FORM_PROC_MODE.Insert
                                 If cmbTemplate.Items.Count > 0 Then
                                     ' A new entry needs a template, so the first one is chosen
                                     ' when none is selected.

@@ -73,7 +73,7 @@ Partial Public Class Frm420107H02P01V01_6
         '*********************************************************************
 
         ' 選択起動モード設定
-        Me.ProcessMode = 1
+        Me.ProcessMode = ProcessModeValue.Regist
 
         'データアクセス呼び出し用クラスへの参照取得
         service = New Svc420107H02P01V01_6(Me)
@@ -93,7 +93,7 @@ Partial Public Class Frm420107H02P01V01_6
     ''' プレビューのためのコンストラクタ
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub New(ByVal argProcessMode As Integer, ByVal argNowPage As Integer, ByVal argData As jp.pelrora.LabelPrintClient.Z01I01V01.Entity.T070DpcPlnTrxHer.T070DpcPlnTrxData)
+    Public Sub New(ByVal argProcessMode As ProcessModeValue, ByVal argNowPage As Integer, ByVal argData As jp.pelrora.LabelPrintClient.Z01I01V01.Entity.T070DpcPlnTrxHer.T070DpcPlnTrxData)
 
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()

@@ -23,7 +23,7 @@ Partial Public Class Frm420107H02P01V01_6
 
         ' Modify mode starts at group 2 without calling SetGroupStatus. Entry mode starts at group
         ' 1 and applies it.
-        If MyBase.ProcessMode = MODE_EDIT Then
+        If MyBase.ProcessMode = ProcessModeConst.Modify_Mode Then
             MyBase.NowGroup = 2
         Else
             MyBase.NowGroup = 1
@@ -32,7 +32,7 @@ Partial Public Class Frm420107H02P01V01_6
 
         ' In Modify mode the record is loaded from page data, and the template controls stay
         ' disabled. Only Entry mode loads and preselects a template.
-        If ProcessMode = MODE_EDIT Then
+        If ProcessMode = ProcessModeConst.Modify_Mode Then
             btnClear.Enabled = False
             Call service.SetPageData(fnc, MyBase.NowPage, "1")
 
@@ -303,10 +303,10 @@ Partial Public Class Frm420107H02P01V01_6
         ' used in both modes. Any other mode leaves the message empty.
         If Ucl420107H02P01V01_Value_07_031.txtShohin_nm.Text = "" Then
             Select Case ProcessMode
-                Case MODE_ADD
+                Case ProcessModeConst.Entry_Mode
                     soushinYoteiMsg = MessageManger.GetMessage("I0742010009", _
                     "発送予定入力データ")
-                Case MODE_EDIT
+                Case ProcessModeConst.Modify_Mode
                     soushinYoteiMsg = MessageManger.GetMessage("I0742010010", _
                     "発送予定入力データ")
             End Select
@@ -315,17 +315,17 @@ Partial Public Class Frm420107H02P01V01_6
             Dim shohinDt As DataTable = T070PdtMst.GetShohinDataFromName(Ucl420107H02P01V01_Value_07_031.txtShohin_nm.Text)
             If shohinDt.Rows.Count <= 0 Then
                 Select Case ProcessMode
-                    Case MODE_ADD
+                    Case ProcessModeConst.Entry_Mode
                         soushinYoteiMsg = MessageManger.GetMessage("I0742010207")
-                    Case MODE_EDIT
+                    Case ProcessModeConst.Modify_Mode
                         soushinYoteiMsg = MessageManger.GetMessage("I0742010207")
                 End Select
             Else
                 Select Case ProcessMode
-                    Case MODE_ADD
+                    Case ProcessModeConst.Entry_Mode
                         soushinYoteiMsg = MessageManger.GetMessage("I0742010009" _
                             , "発送予定入力データ")
-                    Case MODE_EDIT
+                    Case ProcessModeConst.Modify_Mode
                         soushinYoteiMsg = MessageManger.GetMessage("I0742010010" _
                             , "発送予定入力データ")
 
@@ -348,7 +348,7 @@ Partial Public Class Frm420107H02P01V01_6
 
         Try
             'データのロック状態をチェックする ver1.4 2013/7/10
-            If ProcessMode = MODE_EDIT Then
+            If ProcessMode = ProcessModeConst.Modify_Mode Then
                 Dim message As String = String.Empty
                 ' A lock is taken only in Modify mode. It is keyed by the record's kanri_no,
                 ' passed as both bounds. When it fails, the message from LockRec is shown and the
@@ -369,9 +369,9 @@ Partial Public Class Frm420107H02P01V01_6
             'メッセージ表示 2014/9/25 add start
             If Configuration.SystemContext.AllowConfirmMsg() Then
                 Select Case ProcessMode
-                    Case MODE_ADD
+                    Case ProcessModeConst.Entry_Mode
                         AgreeFlg = (MessageBox.Show(soushinYoteiMsg, "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK)
-                    Case MODE_EDIT
+                    Case ProcessModeConst.Modify_Mode
                         AgreeFlg = (MessageBox.Show(soushinYoteiMsg, "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK)
                 End Select
             Else
@@ -379,9 +379,9 @@ Partial Public Class Frm420107H02P01V01_6
             End If
             If AgreeFlg Then
                 Select Case ProcessMode
-                    Case MODE_ADD
+                    Case ProcessModeConst.Entry_Mode
                         result = service.InsertData()
-                    Case MODE_EDIT
+                    Case ProcessModeConst.Modify_Mode
                         result = service.UpdateData()
                 End Select
                 If result Then
@@ -389,7 +389,7 @@ Partial Public Class Frm420107H02P01V01_6
                     ' The form is cleared for the next entry only when the button parameter is
                     ' Login and the mode is Entry. LoginAndClose is checked separately below and
                     ' closes the form in either mode.
-                    If Me.btnSubmit.Parameter = DBHelper.GetString(BaseEntryForm.ButtonParameter.Login) AndAlso ProcessMode = MODE_ADD Then
+                    If Me.btnSubmit.Parameter = DBHelper.GetString(BaseEntryForm.ButtonParameter.Login) AndAlso ProcessMode = ProcessModeConst.Entry_Mode Then
 
                         '画面クリア
                         service.InitFlg = True

@@ -122,7 +122,7 @@ Partial Public Class Svc420107H02P01V01_5
         Dim data As New T070DpcPlnTrxHer.T070DpcPlnTrxData
         ' Snapshot of the form as it stands now, compared below with compareRow, which holds the
         ' form as it was right after the previous page load.
-        Me.GetData(data, 2)
+        Me.GetData(data, OverLapStatus.SYOSEI)
 
         ' Only type "2" asks before discarding; LoginAndNextFlg skips the question.
         If type = "2" And LoginAndNextFlg = False Then
@@ -261,7 +261,7 @@ Partial Public Class Svc420107H02P01V01_5
         SetConveniEnabled()
         ' Taken after every setter above has run, so the next page change flags only edits made by
         ' the user, not values written during this load.
-        Call Me.GetData(compareRow, 2)
+        Call Me.GetData(compareRow, OverLapStatus.SYOSEI)
 
         Call ShiteibasyoCheck()
 
