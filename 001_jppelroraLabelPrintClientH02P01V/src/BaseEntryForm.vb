@@ -266,11 +266,12 @@ Public Class BaseEntryForm
                         Return
                     End If
 
-                    ' In mode 1 only Me.retResult is set. resultPrint stays empty, so the linkage
-                    ' block below is not entered.
+                    ' In mode 1 both Me.retResult and resultPrint are set, so the linkage
+                    ' block below runs.
                     frm = Nothing
 
                     Me.retResult = "IF"
+                    resultPrint = "IF"
                 Else
                     ' Any mode other than 0 or 1 skips printing and goes straight to the center
                     ' linkage.
