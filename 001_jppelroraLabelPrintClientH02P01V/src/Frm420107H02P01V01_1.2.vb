@@ -169,6 +169,7 @@ Partial Public Class Frm420107H02P01V01_1
             frm = New Sub420107H02P01V01(data)
             ' ShowDialog is modal, so this screen waits until the dialog closes.
             frm.ShowDialog()
+            frm.Dispose()
         End With
 
     End Sub
