@@ -62,11 +62,11 @@ Partial Public Class Frm420107H02P01V01_1
         service.SetLabelEnabled(Me.Controls)
 
         ' Only new entries get dates. The reception date is yyyyMMdd text from
-        ' SqlHelper.GetNowDate, and the dispatch date field takes the local clock.
+        ' SqlHelper.GetNowDate, and the dispatch date field takes the same date.
         If ProcessMode = ProcessModeKbn.Create Then
             Dim nowDate As Date = SqlHelper.GetNowDate()
             Me.Ucl420107H02P01V01_Value_011.UketsukeDate = nowDate.ToString("yyyyMMdd")
-            Me.Ucl420107H02P01V01_Value_011.txtHaisoyoteidd_ymd.Value = DateTime.Now
+            Me.Ucl420107H02P01V01_Value_011.txtHaisoyoteidd_ymd.Value = nowDate
         End If
         ' Focus goes to the dispatch date field in every mode.
         Me.Ucl420107H02P01V01_Value_011.txtHaisoyoteidd_ymd.SetFocus()
