@@ -155,6 +155,7 @@ Partial Public Class Frm420107H02P01V01_2
             DataClass = New Sub420107H02P01V01(dataDaibiki)
             ' ShowDialog is modal, so this screen waits until the dialog closes.
             DataClass.ShowDialog()
+            DataClass.Dispose()
         End With
 
     End Sub
