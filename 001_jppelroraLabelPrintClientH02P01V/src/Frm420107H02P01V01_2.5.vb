@@ -1221,13 +1221,14 @@ Partial Public Class Frm420107H02P01V01_2
                     If Not (Ucl420107H02P01V01_Value_011.txtHaisoyoteidd_ymd.Text.Trim = "") Then
                         Dim tempRow2 As DataRow = T070SigStgMst.FindByPrimaryKey("59", "2")
                         ' The allowed window comes from settings row "59","2". CONSTANT01 gives
-                        ' the days back and CONSTANT02 the days ahead, both counted from Date.Now
-                        ' including its time of day, while the entered date carries no time.
+                        ' the days back, counted from today's date, and CONSTANT02 the days ahead,
+                        ' counted from Date.Now including its time of day, while the entered date
+                        ' carries no time.
                         ' Example: with CONSTANT02 = 11, a date 11 days ahead falls at midnight,
                         ' below the upper bound, and is accepted. A date 12 days ahead is
                         ' rejected.
-                        Dim Maxdate1 As Integer = DBHelper.GetInt(tempRow2("CONSTANT02")) '発送予定日が今現在を基準に、11日後まで（11日後まで含む）入力可能
                         If Not tempRow2 Is Nothing Then
+                            Dim Maxdate1 As Integer = DBHelper.GetInt(tempRow2("CONSTANT02")) '発送予定日が今現在を基準に、11日後まで（11日後まで含む）入力可能
                             Dim Mindate1 As Integer = DBHelper.GetInt(tempRow2("CONSTANT01")) '発送予定日が今現在を基準に、1日前まで入力可能
 
                             Dim shafke2 As DateTime
@@ -1243,7 +1244,7 @@ Partial Public Class Frm420107H02P01V01_2
                                     End If
                                 End With
                             End If
-                            If shafke2 < Date.Now.AddDays(-Mindate1) Then
+                            If shafke2 < Date.Today.AddDays(-Mindate1) Then
                                 ' Both bounds share message E0742019046, which is filled with the
                                 ' days-back and days-ahead counts.
                                 Dim msg As String = MessageManger.GetMessage("E0742019046", Mindate1.ToString(), Maxdate1.ToString())
