@@ -214,6 +214,7 @@ Partial Public Class Frm420107H02P01V01_3
             ' is read back from it.
             adSubFrm = New jp.pelrora.LabelPrintClient.H02P01V01.Sub420107H02P01V01(tmpData)
             adSubFrm.ShowDialog()
+            adSubFrm.Dispose()
         End With
 
     End Sub
