@@ -66,11 +66,11 @@ Partial Public Class Frm420107H02P01V01_3
                         Try
                             If argControl.Id = Ucl420107H02P01V01_Value_01_011.txtSyukka_kigen_ymd.Id Then
                                 ' This Date.Parse is only a probe. Its result is discarded and
-                                ' only the exception matters. It runs only when the control
-                                ' being left is txtSyukka_kigen_ymd. Leaving
-                                ' txtTochaku_kigen_ymd skips the probe and goes straight to
-                                ' the conversions below.
+                                ' only the exception matters. It checks the date held by
+                                ' the control being left.
                                 Date.Parse(DBHelper.GetInt(.txtSyukka_kigen_ymd.Text.Replace("/", "")).ToString("####/##/##"))
+                            ElseIf argControl.Id = Ucl420107H02P01V01_Value_01_011.txtTochaku_kigen_ymd.Id Then
+                                Date.Parse(DBHelper.GetInt(.txtTochaku_kigen_ymd.Text.Replace("/", "")).ToString("####/##/##"))
                             End If
                         Catch
                             MessageBox.Show("正しい日付を入力して下さい。", "警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1355,14 +1355,14 @@ Partial Public Class Frm420107H02P01V01_3
                             End With
 
                         End If
-                        ' The window is measured from the current time, not from midnight,
-                        ' while the entered date has no time part. For example, with
-                        ' CONSTANT01 = 3 and CONSTANT02 = 10 checked at 10:00, the lower bound
-                        ' is 10:00 three days back. A date exactly three days back (00:00)
-                        ' falls before it and is rejected. The upper bound is 10:00 ten days
-                        ' ahead, so a date exactly ten days ahead is accepted. The back edge
-                        ' is therefore exclusive and the forward edge inclusive.
-                        If datehaisou < Date.Now.AddDays(-day_start) Then
+                        ' The lower bound is measured from midnight today and the upper
+                        ' bound from the current time, while the entered date has no time
+                        ' part. For example, with CONSTANT01 = 3 and CONSTANT02 = 10 checked
+                        ' at 10:00, the lower bound is 00:00 three days back, so a date
+                        ' exactly three days back is accepted. The upper bound is 10:00 ten
+                        ' days ahead, so a date exactly ten days ahead is accepted. Both
+                        ' edges are therefore inclusive.
+                        If datehaisou < Date.Today.AddDays(-day_start) Then
                             ' メッセージ表示
                             MessageBox.Show(MessageManger.GetMessage("E0742019046", day_start.ToString(), day_end.ToString()), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return False
