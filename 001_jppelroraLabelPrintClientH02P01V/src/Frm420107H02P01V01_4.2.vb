@@ -146,10 +146,11 @@ Partial Public Class Frm420107H02P01V01_4
         temp = Me.service.GetTemplateData()
         With Me.Ucl420107H02P01V01_Value_031
             ''表示
-            Dim f As New Sub420107H02P01V01(temp)
-            ' The cash-on-delivery dialog is modal and is given the current template data; its
-            ' dialog result is not read here.
-            Call f.ShowDialog()
+            Using f As New Sub420107H02P01V01(temp)
+                ' The cash-on-delivery dialog is modal and is given the current template data; its
+                ' dialog result is not read here.
+                Call f.ShowDialog()
+            End Using
         End With
     End Sub
 
