@@ -1023,12 +1023,10 @@ Partial Public Class Frm420107H02P01V01_4
                                 End If
                             End With
                         End If
-                        ' Now carries the time of day while the entered date is at midnight.
-                        ' So a date exactly CONSTANT01 days back fails unless the check runs
-                        ' at midnight, and a date exactly CONSTANT02 days ahead passes. With
-                        ' CONSTANT01 = 3 at 10:00, three days back is ten hours short of the
-                        ' limit.
-                        If dtHaisoyotei < DateTime.Now.AddDays(-intBeforeDays) Then
+                        ' The lower limit is today's date at midnight, so a date exactly
+                        ' CONSTANT01 days back passes. The upper limit uses Now, which carries
+                        ' the time of day, so a date exactly CONSTANT02 days ahead passes.
+                        If dtHaisoyotei < DateTime.Today.AddDays(-intBeforeDays) Then
                             MessageBox.Show(MessageManger.GetMessage("E0742019046", New String() {intBeforeDays.ToString, intAfterDays.ToString}), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return False
                         End If
