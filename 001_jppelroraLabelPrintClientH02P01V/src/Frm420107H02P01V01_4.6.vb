@@ -389,6 +389,7 @@ Partial Public Class Frm420107H02P01V01_4
     Private Sub CalculateUnchinAction(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If String.Equals(Ucl420107H02P01V01_Value_141.txtTodoke_group_cd.Text, String.Empty) <> True Then
             MessageBox.Show("お届け先グループコード入力時は運賃計算できません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
         End If
 
         ' The cursor is restored in Finally even when the calculation fails; errors are
@@ -551,7 +552,7 @@ Partial Public Class Frm420107H02P01V01_4
         If Integer.TryParse(shohin_jyuryo_amn_str, NumberStyles.Any, CultureInfo.CurrentCulture, intShohin_jyuryo_amn) = True Then
             'END 要望No.16
 
-            keikokuResultsp = Integer.Parse(shohin_jyuryo_amn_str.Replace(",", ""))
+            keikokuResultsp = intShohin_jyuryo_amn
 
             '定形外郵便出力の場合に統制チェック
             If Ucl420107H02P01V01_Value_07_031.chkTeikeigaiKikakugai_Flg.Checked Then
