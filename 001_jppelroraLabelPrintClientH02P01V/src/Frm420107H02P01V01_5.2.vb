@@ -234,8 +234,9 @@ Partial Public Class Frm420107H02P01V01_5
         With Me.Ucl420107H02P01V01_Value_031
             ' The dialog is modal and its result is not read. It only shows the data returned by
             ' GetTemplateData.
-            Dim fr As Sub420107H02P01V01 = New Sub420107H02P01V01(ents)
-            fr.ShowDialog()
+            Using fr As Sub420107H02P01V01 = New Sub420107H02P01V01(ents)
+                fr.ShowDialog()
+            End Using
         End With
 
     End Sub
