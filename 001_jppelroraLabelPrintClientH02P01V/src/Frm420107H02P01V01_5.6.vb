@@ -76,13 +76,15 @@ Partial Public Class Frm420107H02P01V01_5
                         Return True
                     Else
                         Try
-                            ' Only the field being left, when it is 出荷期限日, gets this parse check.
+                            ' Only the field being left gets this parse check.
                             ' The parsed value is discarded; the call serves only to throw on an
                             ' impossible value. Slashes are removed, the digits read as an integer
                             ' and re-formatted with "####/##/##", so 12345678 becomes
                             ' "1234/56/78", which Date.Parse rejects and the Catch reports.
                             If argControl.Id = DirectCast(Me.Ucl420107H02P01V01_Value_01_011.txtSyukka_kigen_ymd, EditBase).Id Then
                                 Dim SyukkaKigen As Date = Date.Parse(DBHelper.GetInt(.txtSyukka_kigen_ymd.Text.Replace("/", "")).ToString("####/##/##"))
+                            ElseIf argControl.Id = DirectCast(Me.Ucl420107H02P01V01_Value_01_011.txtTochaku_kigen_ymd, EditBase).Id Then
+                                Dim TochakuKigen As Date = Date.Parse(DBHelper.GetInt(.txtTochaku_kigen_ymd.Text.Replace("/", "")).ToString("####/##/##"))
                             End If
                         Catch
                             MessageBox.Show("正しい日付を入力して下さい。", "警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1108,9 +1110,9 @@ Partial Public Class Frm420107H02P01V01_5
                 With Me.Ucl420107H02P01V01_Value_051
                     Dim drGoiPostal As Entity.T021PostalCodeList.PostalRow = Nothing
                     ' An empty zip, which is possible only for a disabled box, runs the delivery
-                    ' date check and accepts the field without filling the address.
+                    ' date check and, if it passes, accepts the field without filling the address.
                     If strTempStr = String.Empty Then
-                        Me.checkSoutatsuDate(argControl)
+                        If Not Me.checkSoutatsuDate(argControl) Then Return False
                         Return True
                     End If
 
@@ -1302,11 +1304,11 @@ Partial Public Class Frm420107H02P01V01_5
 
                 ' [ID:0000218][Rcv-UT-Bug-20130311]発送予定日の入力値がアラームの範囲内である場合はエラー状態で警告を表示する start
                 If argControl.Id = DirectCast(Me.Ucl420107H02P01V01_Value_01_011.txtHaisoyoteidd_ymd, EditBase).Id And Not CType(Me.Ucl420107H02P01V01_Value_01_011.txtHaisoyoteidd_ymd, TextBox).Text.Trim = "" Then
-                    ' 配送予定日 must lie within CONSTANT01 days before and CONSTANT02 days after the
-                    ' current moment, read from T070SigStgMst key ("59", "1"); without that row
-                    ' there is no range check. The bounds carry the time of day. At 15:00 with
-                    ' CONSTANT01 = 3, a date exactly 3 days back is midnight, earlier than the
-                    ' bound, and is rejected. With CONSTANT02 = 10, a date exactly 10 days ahead
+                    ' 配送予定日 must lie within CONSTANT01 days before today and CONSTANT02 days after
+                    ' the current moment, read from T070SigStgMst key ("59", "1"); without that row
+                    ' there is no range check. The lower bound is a date without time of day, so
+                    ' at 15:00 with CONSTANT01 = 3, a date exactly 3 days back is accepted. With
+                    ' CONSTANT02 = 10, a date exactly 10 days ahead
                     ' is accepted.
                     Dim sigsrtg_51 As DataRow = T070SigStgMst.FindByPrimaryKey("59", "1")
                     If sigsrtg_51 IsNot Nothing Then
@@ -1323,7 +1325,7 @@ Partial Public Class Frm420107H02P01V01_5
                             End With
 
                         End If
-                        If (tmpHaisoyoteiYmd < Date.Now.AddDays(-param1)) Then
+                        If (tmpHaisoyoteiYmd < Date.Today.AddDays(-param1)) Then
                             MessageBox.Show(MessageManger.GetMessage("E0742019046", param1.ToString, param2.ToString), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return False
                         End If
