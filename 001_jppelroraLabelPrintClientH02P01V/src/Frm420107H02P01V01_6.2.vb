@@ -231,6 +231,7 @@ Partial Public Class Frm420107H02P01V01_6
 
             frm = New Sub420107H02P01V01(Template)
             frm.ShowDialog()
+            frm.Dispose()
         End With
 
     End Sub
