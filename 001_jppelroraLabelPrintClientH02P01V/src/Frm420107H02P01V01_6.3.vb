@@ -138,7 +138,7 @@ Partial Public Class Frm420107H02P01V01_6
     Private Sub btnSetshohin_cd_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         'サブウィンドウ表示
-        Dim subform As New SubNameSelForm(SubNameSelForm.DIALOG_TYPE.SHOHIN)
+        Using subform As New SubNameSelForm(SubNameSelForm.DIALOG_TYPE.SHOHIN)
         'サブウィンドウから戻った時
         With Ucl420107H02P01V01_Value_151
             If subform.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -150,6 +150,7 @@ Partial Public Class Frm420107H02P01V01_6
             End If
             Call .SetView()
         End With
+        End Using
 
     End Sub
 
@@ -157,7 +158,7 @@ Partial Public Class Frm420107H02P01V01_6
     Private Sub btnTodoke_group_cd_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         With Ucl420107H02P01V01_Value_141
-            Dim subform As New SubNameSelForm(SubNameSelForm.DIALOG_TYPE.TODOKESAKI_GROUP)
+            Using subform As New SubNameSelForm(SubNameSelForm.DIALOG_TYPE.TODOKESAKI_GROUP)
             If subform.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 .txtTodoke_group_cd.Text = subform.RecodeData.code
                 .lblTodoke_group_nm.Text = subform.RecodeData.name
@@ -166,6 +167,7 @@ Partial Public Class Frm420107H02P01V01_6
                 Me.Ucl420107H02P01V01_Value_041.SetControls(False)
                 System.Windows.Forms.MessageBox.Show("お届け先グループコード入力時は運賃計算できません。", "確認", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
             End If
+            End Using
         End With
 
     End Sub
