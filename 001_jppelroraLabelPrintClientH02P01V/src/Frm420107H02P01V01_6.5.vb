@@ -1193,7 +1193,7 @@ Partial Public Class Frm420107H02P01V01_6
                 Dim Postal As New T021PostalCodeList.PostalRow
                 'ハイフン、アンダースコアのみの場合は、変換を行わない。
                 If strGoiraiZip = String.Empty Then
-                    checkSoutatsuDate()
+                    If checkSoutatsuDate() = False Then Return False
                     Return True
                 End If
                 ' Same fill rule as the destination zip: the zip is normalised, and only enabled,
@@ -1379,9 +1379,9 @@ Partial Public Class Frm420107H02P01V01_6
 
                     ' The accepted window runs from CONSTANT01 days before now to CONSTANT02 days
                     ' after now. With 7 and 30, a shipping date 8 days back or 31 days ahead is
-                    ' rejected. Both bounds are measured from the current date and time, not from
-                    ' midnight.
-                    If shipDate < Date.Now.AddDays(-repArrivalDateLimitBack) Then
+                    ' rejected. The lower bound is measured from midnight of the current date, and
+                    ' the upper bound from the current date and time.
+                    If shipDate < Date.Today.AddDays(-repArrivalDateLimitBack) Then
                         MessageBox.Show(MessageManger.GetMessage("E0742019046", repArrivalDateLimitBack.ToString, repArrivalDateLimitFuture.ToString),
                                                     "エラー",
                                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
