@@ -109,7 +109,7 @@ Partial Public Class Frm420107H02P01V01_6
                 todoke_postel_no = Me.Ucl420107H02P01V01_Value_041.todoke_kyokudome_zip.Replace("-", String.Empty).Replace("_", String.Empty)
             End If
         Else
-            todoke_postel_no = Me.Ucl420107H02P01V01_Value_05_031.txtGoirai_kokyaku_zip.Text.Replace("-", String.Empty).Replace("_", String.Empty)
+            todoke_postel_no = Me.Ucl420107H02P01V01_Value_041.txtTodoke_kokyaku_zip.Value.ToString().Trim().Replace("-", String.Empty).Replace("_", String.Empty)
         End If
         ' Slashes are removed, so yyyy/MM/dd becomes yyyyMMdd for the calculation call.
         soutatsu_date = Me.Ucl420107H02P01V01_Value_01_021.txtHaisoyoteidd_ymd.Text.Trim.Replace("/", String.Empty)
@@ -233,9 +233,10 @@ Partial Public Class Frm420107H02P01V01_6
     End Function
 
     Private Sub CalculateUnchinAction(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' The warning does not stop the calculation; it still runs after the message is closed.
+        ' The warning stops the calculation; nothing is calculated after the message is closed.
         If Me.Ucl420107H02P01V01_Value_141.txtTodoke_group_cd.Text <> String.Empty Then
             MessageBox.Show("お届け先グループコード入力時は運賃計算できません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         End If
 
         ' The Finally block restores the cursor even if the calculation throws. The exception is
