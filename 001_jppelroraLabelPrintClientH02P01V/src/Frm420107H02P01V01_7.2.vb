@@ -294,6 +294,7 @@ Partial Public Class Frm420107H02P01V01_7
 
             ' ShowDialog is modal. Focus stays in the dialog until it closes.
             Sub420107H02P01V01.ShowDialog()
+            Sub420107H02P01V01.Dispose()
 
         End With
     End Sub
