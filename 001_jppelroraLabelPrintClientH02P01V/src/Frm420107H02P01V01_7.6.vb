@@ -82,11 +82,13 @@ Partial Public Class Frm420107H02P01V01_7
                     End If
                     Try
                         If argControl.Id = Ucl420107H02P01V01_Value_01_011.txtSyukka_kigen_ymd.Id Then
-                            ' Only the shipping deadline is test-parsed; the arrival deadline is
-                            ' not. The digits are run through the mask "####/##/##", so 12345678
+                            ' Whichever deadline is being left is test-parsed. The digits are run
+                            ' through the mask "####/##/##", so 12345678
                             ' becomes "1234/56/78", which Date.Parse rejects (month 56), and the
                             ' catch shows the warning.
                             Call Date.Parse(DBHelper.GetInt(.txtSyukka_kigen_ymd.Text.Replace("/", "")).ToString("####/##/##"))
+                        ElseIf argControl.Id = Ucl420107H02P01V01_Value_01_011.txtTochaku_kigen_ymd.Id Then
+                            Call Date.Parse(DBHelper.GetInt(.txtTochaku_kigen_ymd.Text.Replace("/", "")).ToString("####/##/##"))
                         End If
                     Catch
                         Global.System.Windows.Forms.MessageBox.Show("正しい日付を入力して下さい。", "警告", Global.System.Windows.Forms.MessageBoxButtons.OK, Global.System.Windows.Forms.MessageBoxIcon.Error)
@@ -1030,7 +1032,7 @@ Partial Public Class Frm420107H02P01V01_7
 
                     If cd = String.Empty Then
                         If Me.m_RpsSitenrenkei_kbn <> "2" Then
-                            checkSoutatsuDate(argControl)
+                            If Not checkSoutatsuDate(argControl) Then Return False
                         End If
                         Return True
                     Else
@@ -1234,13 +1236,13 @@ Partial Public Class Frm420107H02P01V01_7
                                             End If
                                             Dim result As DialogResult = MessageBox.Show(MessageManger.GetMessage("I0742010009", "集荷先"), "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
 
-                                            ' Unlike the sender and recipient key paths,
+                                            ' As in the sender and recipient key paths,
                                             ' cancelling the registration prompt here returns
-                                            ' False, so the pickup key fails the check. The cancel
-                                            ' in the non-dictionary branch below still returns
+                                            ' True, so the pickup key passes the check. The cancel
+                                            ' in the non-dictionary branch below also returns
                                             ' True.
                                             If (result = Windows.Forms.DialogResult.Cancel) Then
-                                                Return False
+                                                Return True
                                             Else
                                                 Dim frm As New M11P01V01.Frm420107M11P01V01(1)
                                                 frm.Kokyaku_syuka_sbt = True
@@ -1653,13 +1655,12 @@ Partial Public Class Frm420107H02P01V01_7
                             End With
                         End If
 
-                        ' The bounds come from Now, which includes the time of day. If the parsed
-                        ' date carries no time part, a date exactly minValue days back falls below
-                        ' the bound whenever the check runs after midnight. Example: minValue 3,
-                        ' run on day D at 10:00; the bound is D-3 10:00, so D-3 is rejected and
-                        ' D-2 is the earliest accepted. On the upper side, D+maxValue is still
+                        ' The lower bound comes from Today, which has no time of day, so a date
+                        ' exactly minValue days back is accepted at any time of day. Example:
+                        ' minValue 3, run on day D at 10:00; the bound is D-3 00:00, so D-3 is
+                        ' the earliest accepted. On the upper side, D+maxValue is still
                         ' accepted.
-                        If haisouYoteiDate < Now.AddDays(-minValue) Then
+                        If haisouYoteiDate < Today.AddDays(-minValue) Then
                             MessageBox.Show(MessageManger.GetMessage("E0742019046", minValue.ToString, maxValue.ToString), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return False
                         End If
