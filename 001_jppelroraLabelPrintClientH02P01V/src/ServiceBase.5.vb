@@ -235,12 +235,12 @@ Partial Public Class ServiceBase
                     ' input_hojo_kbn must not be Nothing. Equals on Nothing throws, and the
                     ' catch below rolls back the whole save.
                     mdl.Head.input_hojo_kbn = "3"
-                ElseIf argData.Head.input_hojo_kbn.Equals("2") Then
-                    argData.Head.input_hojo_kbn = "3"
-                ElseIf argData.Head.input_hojo_kbn.Equals("3") Then
+                ElseIf mdl.Head.input_hojo_kbn.Equals("2") Then
+                    mdl.Head.input_hojo_kbn = "3"
+                ElseIf mdl.Head.input_hojo_kbn.Equals("3") Then
                     'OK
                 Else
-                    argData.Head.input_hojo_kbn = "0"
+                    mdl.Head.input_hojo_kbn = "0"
                 End If
 
                 '090.発送予定入力データ_Hテーブル
@@ -344,7 +344,8 @@ Partial Public Class ServiceBase
                         Else
                             MessageBox.Show(MessageManger.GetMessage("E0742019048"), "エラー",
                                             MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            Exit Select
+                            dao.Rollback()
+                            Return False
                         End If
                     Else
                         ' A missing member row is logged as a logic inconsistency, then the
