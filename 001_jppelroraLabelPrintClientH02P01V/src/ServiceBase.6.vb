@@ -273,6 +273,8 @@ Partial Public Class ServiceBase
                         Else '「0」想定外
                             MessageBox.Show(MessageManger.GetMessage("E0742019048"), _
                                        "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            dAccess.Rollback()
+                            Return False
                         End If
                     Else
                         WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
