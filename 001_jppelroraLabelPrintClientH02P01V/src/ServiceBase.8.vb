@@ -278,18 +278,18 @@ Partial Public Class ServiceBase
             leisurekubun = "0"
         End If
         Dim kukoriyo_kbn As String = data.Rows(0)("kukoriyo_kbn").ToString().Trim()
-        If String.IsNullOrEmpty(leisurekubun) Then
-            leisurekubun = "0"
+        If String.IsNullOrEmpty(kukoriyo_kbn) Then
+            kukoriyo_kbn = "0"
         End If
 
         Dim haitatsushitei_sbt As String = data.Rows(0)("haitatsushitei_sbt").ToString().Trim()
-        If String.IsNullOrEmpty(leisurekubun) Then
-            leisurekubun = "0"
+        If String.IsNullOrEmpty(haitatsushitei_sbt) Then
+            haitatsushitei_sbt = "0"
         End If
 
         Dim yubin_sbt As String = data.Rows(0)("yubin_sbt").ToString().Trim()
-        If String.IsNullOrEmpty(leisurekubun) Then
-            leisurekubun = "0"
+        If String.IsNullOrEmpty(yubin_sbt) Then
+            yubin_sbt = "0"
         End If
         Dim kakitome_security_sbt As String = data.Rows(0)("kakitome_security_sbt").ToString().Trim()
         If String.IsNullOrEmpty(kakitome_security_sbt) Then
