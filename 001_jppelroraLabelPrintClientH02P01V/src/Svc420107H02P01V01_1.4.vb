@@ -190,12 +190,12 @@ Partial Public Class Svc420107H02P01V01_1
         With Me.m_form.Ucl420107H02P01V01_Value_041
             'ＯＫと変わるならコピーしない為コピーかつ２個以上の時コピーしない
             '届け先カナ氏名
-            If argFlg = 2 And DBHelper.GetInt(yuso_kosu) > 2 And Not tempData.Head.todoke_group_cd = "" Then
+            If argFlg = 2 And DBHelper.GetInt(yuso_kosu) >= 2 And Not tempData.Head.todoke_group_cd = "" Then
                 'コピーする時の処理
                 '以前のデータに届け先グループコードがある場合
                 '一旦空で設定
                 T070DpcPlnTrxData.Head.todoke_kokyaku_zip = Nothing '届け先_郵便番号
-                ' This branch runs only for a copy (argFlg 2) when yuso_kosu is above 2 and
+                ' This branch runs only for a copy (argFlg 2) when yuso_kosu is 2 or more and
                 ' tempData has a recipient group code. Every recipient field, the mail flags
                 ' included, is left as Nothing, so the copy carries no recipient.
                 T070DpcPlnTrxData.Head.todoke_kokyaku_adr1 = Nothing '届け先_住所1
