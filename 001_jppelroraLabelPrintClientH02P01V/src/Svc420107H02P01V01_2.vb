@@ -1037,11 +1037,11 @@ Public Class Svc420107H02P01V01_2
         With m_form.Ucl420107H02P01V01_Value_04_011
 
             ' Recipient fields are left as Nothing only when all three hold: the read is for
-            ' comparison (argFlg 2), the remembered piece count is above 2, and tempData
+            ' comparison (argFlg 2), the remembered piece count is 2 or more, and tempData
             ' carries a group code. The comparison then ignores recipient edits. Example:
-            ' yuso_kosu "3" with a group code skips them, while "2" still compares them. With
+            ' yuso_kosu "2" with a group code skips them, while "1" still compares them. With
             ' argFlg 1 the recipient is always read from the form.
-            If Not (argFlg = 2 And DBHelper.GetInt(yuso_kosu) > 2 And Not tempData.Head.todoke_group_cd = "") Then
+            If Not (argFlg = 2 And DBHelper.GetInt(yuso_kosu) >= 2 And Not tempData.Head.todoke_group_cd = "") Then
                 '2011/6/9 データセット時に、htmlデコードしないように修正) 
                 T070DpcPlnTrxData.Head.todoke_kokyaku_zip = .txtTodoke_kokyaku_zip.Text.Replace("_", "").Replace("-", "")
                 '2011/6/9 データセット時に、htmlデコードしないように修正) 
@@ -1750,11 +1750,14 @@ Public Class Svc420107H02P01V01_2
         GetData(tempData, 1)
         ret = MyBase.InsertData(tempData)
         ' With two or more pieces the forwarding work table is updated too, and its result
-        ' replaces the insert's result in ret.
+        ' is combined with the insert's result in ret.
         If DBHelper.GetInt(tempData.Head.yuso_kosu) >= 2 Then
-            ret = UpdateT070WrkTblFwdDat()
+            ret = UpdateT070WrkTblFwdDat() And ret
         End If
         yuso_kosu = DBHelper.GetInt(tempData.Head.yuso_kosu).ToString()
+        If yuso_kosu = "0" Then
+            yuso_kosu = ""
+        End If
         ' The baseline is refreshed from the saved form so that a page move right after
         ' registering does not prompt.
         GetData(compareRow, 2)
@@ -1778,9 +1781,9 @@ Public Class Svc420107H02P01V01_2
             '郵送個数値とテキストボックスの値が違う場合更新確認ダイアログ表示
             If MessageBox.Show(MessageManger.GetMessage("I0742010017"), "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK Then
                 ret = UpdateData(tempData)
-                ' The returned value is that of the merge call; it replaces the result of the
-                ' update just above.
-                ret = UpdateT070WrkTblFwdDatForMerge(tempData)
+                ' The merge result is combined with the result of the update just above, so
+                ' either one failing gives False.
+                ret = UpdateT070WrkTblFwdDatForMerge(tempData) And ret
             Else
                 ' On Cancel nothing is saved, and yuso_kosu and the baseline keep their
                 ' earlier values.
@@ -1865,8 +1868,7 @@ Public Class Svc420107H02P01V01_2
     End Sub
 
     ''' <summary>
-    ''' Zeroes the amounts. sokutatsushitei_amn and kakitome_amn are not touched and keep their
-    ''' earlier values.
+    ''' Zeroes the amounts, sokutatsushitei_amn and kakitome_amn included.
     ''' </summary>
     Friend Sub SetUnchinResultNG()
         'データ連携：金額項目を追加
@@ -1874,9 +1876,11 @@ Public Class Svc420107H02P01V01_2
         compareRow.Head.fukurounchin_amn = "0"
         compareRow.Head.kihonryokin_amn = "0"
         compareRow.Head.warimashi_amn = "0"
+        compareRow.Head.sokutatsushitei_amn = "0"
         compareRow.Head.horei_amn = "0"
         compareRow.Head.waribiki_amn = "0"
         compareRow.Head.yuubinsyokei_amn = "0"
+        compareRow.Head.kakitome_amn = "0"
         compareRow.Head.daibiki_hikikae_amn = "0"
         compareRow.Head.chosei_amn = "0"
         compareRow.Head.sonota_amn = "0"
