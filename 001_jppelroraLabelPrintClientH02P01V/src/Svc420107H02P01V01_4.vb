@@ -1437,11 +1437,11 @@ Public Class Svc420107H02P01V01_4
         End With
         With m_form.Ucl420107H02P01V01_Value_041
 
-            ' For the snapshot only: when the count in yuso_kosu is above 2 and tempData has a
+            ' For the snapshot only: when the count in yuso_kosu is 2 or more and tempData has a
             ' group code, destination fields are set to Nothing instead of being read. The
             ' condition reads tempData, not the form, so tempData must already hold the loaded
             ' record.
-            If Not (argFlg = 2 And DBHelper.GetInt(yuso_kosu) > 2 And tempData.Head.todoke_group_cd <> "") Then
+            If Not (argFlg = 2 And DBHelper.GetInt(yuso_kosu) >= 2 And tempData.Head.todoke_group_cd <> "") Then
                 '届先　郵便番号
                 T070DpcPlnTrxData.Head.todoke_kokyaku_zip = CType(.txtTodoke_kokyaku_zip.Text, String).Replace("_", "").Replace("-", "")
                 '届先　お客様住所１
@@ -2430,10 +2430,13 @@ Public Class Svc420107H02P01V01_4
         'データベース登録
         flg_cmp = InsertData(tempData)
         If DBHelper.GetInt(tempData.Head.yuso_kosu) >= 2 Then
-            flg_cmp = UpdateT070WrkTblFwdDat()
+            flg_cmp = flg_cmp And UpdateT070WrkTblFwdDat()
         End If
         ' The saved count becomes the value that UpdateData compares against next time.
         yuso_kosu = DBHelper.GetInt(tempData.Head.yuso_kosu).ToString()
+        If yuso_kosu = "0" Then
+            yuso_kosu = ""
+        End If
 
         ' The baseline is taken again after saving, so the next page change does not prompt for
         ' input that is already saved.
@@ -2464,7 +2467,7 @@ Public Class Svc420107H02P01V01_4
 
                 'データベース登録
                 flg_cmp = UpdateData(tempData)
-                flg_cmp = UpdateT070WrkTblFwdDatForMerge(tempData)
+                flg_cmp = flg_cmp And UpdateT070WrkTblFwdDatForMerge(tempData)
             Else
                 ' On Cancel nothing is saved and the baseline is kept, so the input still counts
                 ' as changed.
@@ -2574,9 +2577,11 @@ Public Class Svc420107H02P01V01_4
         compareRow.Head.fukurounchin_amn = "0"
         compareRow.Head.kihonryokin_amn = "0"
         compareRow.Head.warimashi_amn = "0"
+        compareRow.Head.sokutatsushitei_amn = "0"
         compareRow.Head.horei_amn = "0"
         compareRow.Head.waribiki_amn = "0"
         compareRow.Head.yuubinsyokei_amn = "0"
+        compareRow.Head.kakitome_amn = "0"
         compareRow.Head.daibiki_hikikae_amn = "0"
         compareRow.Head.chosei_amn = "0"
         compareRow.Head.sonota_amn = "0"
