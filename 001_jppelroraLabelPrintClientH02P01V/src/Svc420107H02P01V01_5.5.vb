@@ -326,8 +326,8 @@ Partial Public Class Svc420107H02P01V01_5
         ' the last word on horei option 2 and can disable it even after it was enabled above.
         saki_com = DBHelper.GetString(m_form.Ucl420107H02P01V01_Value_11_011.cmbSaki_com_member_id.SelectedValue)
         ' Only the first two comma-separated parts, member ID and PC ID, are passed to the
-        ' lookup. The value needs at least two parts here.
-        If Not T070MemberDic.GetFrzUtlPbyFlg(saki_com.Split(",")(0), saki_com.Split(",")(1)) Then
+        ' lookup. A non-empty value needs at least two parts here.
+        If Not saki_com.Equals(String.Empty) AndAlso Not T070MemberDic.GetFrzUtlPbyFlg(saki_com.Split(",")(0), saki_com.Split(",")(1)) Then
             '冷凍圏外の場合
             m_form.Ucl420107H02P01V01_Value_07_021.rdoHorei_sbt2.Enabled = False
         End If
@@ -507,9 +507,9 @@ Partial Public Class Svc420107H02P01V01_5
         End If
         Dim saki_com As String = DBHelper.GetString(m_form.Ucl420107H02P01V01_Value_11_011.cmbSaki_com_member_id.SelectedValue)
 
-        ' As in SetSbtEnable, this runs last and needs a recipient value with at least two
-        ' comma-separated parts.
-        If Not T070MemberDic.GetFrzUtlPbyFlg(saki_com.Split(",")(0), saki_com.Split(",")(1)) Then
+        ' As in SetSbtEnable, this runs last, and a non-empty recipient value needs at least
+        ' two comma-separated parts.
+        If Not saki_com.Equals(String.Empty) AndAlso Not T070MemberDic.GetFrzUtlPbyFlg(saki_com.Split(",")(0), saki_com.Split(",")(1)) Then
             '冷凍圏外の場合
             m_form.Ucl420107H02P01V01_Value_07_021.rdoHorei_sbt2.Enabled = False
         End If
