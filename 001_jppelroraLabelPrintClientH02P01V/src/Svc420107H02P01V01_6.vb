@@ -823,7 +823,7 @@ Public Class Svc420107H02P01V01_6
         With m_form.Ucl420107H02P01V01_Value_041
             If Not _
                 (argFlg = 2 _
-                 And DBHelper.GetInt(Me.yuso_kosu) > 2 _
+                 And DBHelper.GetInt(Me.yuso_kosu) >= 2 _
                  And Not tempData.Head.todoke_group_cd = String.Empty) Then
                 T070DpcPlnTrxData.Head.todoke_kokyaku_zip = .txtTodoke_kokyaku_zip.Text.Replace("_", "").Replace("-", "")
                 T070DpcPlnTrxData.Head.todoke_kokyaku_adr1 = .txtTodoke_kokyaku_adr1.Text
@@ -1379,14 +1379,18 @@ Public Class Svc420107H02P01V01_6
         GetData(tempData, 1)
 
         blnRet = InsertData(tempData)
-        ' When two or more pieces are sent, the return value comes from UpdateT070WrkTblFwdDat
-        ' rather than from the insert.
+        ' When two or more pieces are sent, the return value combines UpdateT070WrkTblFwdDat
+        ' with the insert.
         If DBHelper.GetInt(tempData.Head.yuso_kosu) >= 2 Then
-            blnRet = UpdateT070WrkTblFwdDat()
+            blnRet = UpdateT070WrkTblFwdDat() And blnRet
         End If
 
         ' 郵送個数保持
         yuso_kosu = DBHelper.GetInt(tempData.Head.yuso_kosu).ToString
+
+        If yuso_kosu = "0" Then
+            yuso_kosu = ""
+        End If
 
         '画面クラス画保持データを更新
         Me.GetData(Me.compareRow, 2)
@@ -1405,12 +1409,12 @@ Public Class Svc420107H02P01V01_6
 
         ' The count check compares strings against the baseline kept in yuso_kosu. If the count
         ' changed, the user must confirm. Cancel returns False without saving. OK saves through
-        ' the merge path, and the merge result becomes the return value.
+        ' the merge path, and the update and merge results together give the return value.
         If tempData.Head.yuso_kosu <> yuso_kosu Then
 
             If MessageBox.Show(MessageManger.GetMessage("I0742010017"), "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK Then
                 blnRet = UpdateData(tempData)
-                blnRet = UpdateT070WrkTblFwdDatForMerge(tempData)
+                blnRet = UpdateT070WrkTblFwdDatForMerge(tempData) And blnRet
             Else
                 Return False
             End If
@@ -1506,6 +1510,8 @@ Public Class Svc420107H02P01V01_6
         compareRow.Head.fukurounchin_amn = "0"
         compareRow.Head.kihonryokin_amn = "0"
         compareRow.Head.warimashi_amn = "0"
+        compareRow.Head.sokutatsushitei_amn = "0"
+        compareRow.Head.kakitome_amn = "0"
         compareRow.Head.horei_amn = "0"
         compareRow.Head.waribiki_amn = "0"
         compareRow.Head.yuubinsyokei_amn = "0"
