@@ -1211,7 +1211,7 @@ Public Class Svc420107H02P01V01_7
         With m_form.Ucl420107H02P01V01_Value_041
             '連行初回時表示制御
             If Not (argFlg = 2 _
-                  And Connection.DBHelper.GetInt(yuso_kosu) > 2 _
+                  And Connection.DBHelper.GetInt(yuso_kosu) >= 2 _
                   And Not (tempData.Head.todoke_group_cd = "")) Then
 
                 T070DpcPlnTrxData.Head.todoke_kokyaku_zip = .txtTodoke_kokyaku_zip.Text.Replace("_", "").Replace("-", "")
@@ -1256,7 +1256,7 @@ Public Class Svc420107H02P01V01_7
                     T070DpcPlnTrxData.Head.todoke_saihaitatsumail_kbn = "1"
                 End If
             Else
-                ' This branch is reached when argFlg is 2, the stored yuso_kosu is above 2 and
+                ' This branch is reached when argFlg is 2, the stored yuso_kosu is 2 or more and
                 ' tempData has a delivery group code. Every destination field is then written
                 ' as Nothing. If that holds for both snapshots, destination edits are
                 ' invisible to the unsaved-changes check. The test reads the yuso_kosu field
@@ -2075,13 +2075,16 @@ Public Class Svc420107H02P01V01_7
         GetData(tempData, 1)
         InsertData = InsertData(tempData)
         If Connection.DBHelper.GetInt(tempData.Head.yuso_kosu) >= 2 Then
-            ' With two or more pieces, the method returns the forwarding-table update result,
-            ' and the insert result is dropped.
-            InsertData = Me.UpdateT070WrkTblFwdDat()
+            ' With two or more pieces, the method returns the forwarding-table update result
+            ' combined with the insert result.
+            InsertData = Me.UpdateT070WrkTblFwdDat() And InsertData
         End If
 
-        ' Unlike UpdateData, a zero count stays "0" here.
+        ' As in UpdateData, a zero count is kept as an empty string.
         yuso_kosu = Connection.DBHelper.GetInt(tempData.Head.yuso_kosu).ToString
+        If yuso_kosu = "0" Then
+            yuso_kosu = ""
+        End If
         '比較データ生成
         GetData(compareRow, 2)
     End Function
@@ -2102,9 +2105,12 @@ Public Class Svc420107H02P01V01_7
         If tempData.Head.yuso_kosu <> yuso_kosu Then
             Dim dr As DialogResult = MessageBox.Show(MessageManger.GetMessage("I0742010017"), "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Question)
             If dr = DialogResult.OK Then
-                ' The merge update's result replaces the result of UpdateData(tempData), so
-                ' only the second call decides the return value.
+                ' A failed record update returns False at once; otherwise the merge update
+                ' decides the return value.
                 UpdateData = UpdateData(Me.tempData)
+                If Not UpdateData Then
+                    Return False
+                End If
                 UpdateData = UpdateT070WrkTblFwdDatForMerge(Me.tempData)
             Else
                 Return False
