@@ -56,6 +56,7 @@ Public Class ucl420107H02P01V01_Value_01
             IsTextChange = True
             Me.txtHaisoyoteidd_ymd.Value = frm.SelectDate
         End If
+        frm.Dispose()
 
     End Sub
 
