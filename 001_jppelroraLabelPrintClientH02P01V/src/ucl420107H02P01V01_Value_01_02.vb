@@ -35,6 +35,7 @@ Public Class ucl420107H02P01V01_Value_01_02
             ctrlLst.Add(btnHaisoyoteidd_ymd)
             m_hsControl("haisoyoteidd_ymd") = ctrlLst
 
+            ctrlLst = New List(Of Control)
             ctrlLst.Add(Panel1)
             ctrlLst.Add(rdoHaisoyoteitime_kbn1)
             ctrlLst.Add(rdoHaisoyoteitime_kbn2)
