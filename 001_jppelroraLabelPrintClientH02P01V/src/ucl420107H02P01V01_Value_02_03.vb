@@ -43,10 +43,10 @@ Public Class ucl420107H02P01V01_Value_02_03
         ' Keyed by field name; each list holds the input controls for that field and, for
         ' radio groups, their panel.
         m_hsControl = New Hashtable
-        m_hsControl("yubin_sbt") = New List(Of Control) From {rdoYubin_sbt1, rdoYubin_sbt2, rdoYubin_sbt3, rdoYubin_sbt5, rdoYubin_sbt6, rdoYubin_sbt7, rdoYubin_sbt8, PnlYubin_sbt}
+        m_hsControl("yubin_sbt") = New List(Of Control) From {rdoYubin_sbt1, rdoYubin_sbt2, rdoYubin_sbt3, rdoYubin_sbt5, rdoYubin_sbt6, rdoYubin_sbt7, rdoYubin_sbt8, rdoYubin_sbt9, PnlYubin_sbt}
         m_hsControl("print_no") = New List(Of Control) From {cmbPrint_no}
         m_hsControl("daibiki_sbt") = New List(Of Control) From {rdoDaibiki_sbt0, rdoDaibiki_sbt1, PnlDaibiki_sbt}
-        m_hsControl("kakitome_security_sbt") = New List(Of Control) From {rdoKakitome_security_sbt0, rdoKakitome_security_sbt2, rdoKakitome_security_sbt2, rdoKakitome_security_sbt3, Pnlkakitome_security_sbt}
+        m_hsControl("kakitome_security_sbt") = New List(Of Control) From {rdoKakitome_security_sbt0, rdoKakitome_security_sbt1, rdoKakitome_security_sbt2, rdoKakitome_security_sbt3, Pnlkakitome_security_sbt}
         m_hsControl("songaiyosyo_amn") = New List(Of Control) From {txtSongaiyosyo_amn}
 
         m_Controls.Add(rdoYubin_sbt1)
