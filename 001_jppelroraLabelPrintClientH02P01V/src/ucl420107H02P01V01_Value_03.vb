@@ -122,6 +122,7 @@ Public Class ucl420107H02P01V01_Value_03
             Me.daibiki_shinakazei_kingaku = de - daibiki_shinashohizei_kingaku
 
             ' 代引表示の場合、送金金額計算を行う
+            Me.Data.Head.daibiki_sbt = m_OrgDaibikiSbt
             If SetView(Me.Data) Then
                 ' This reads Me.Data, so SetView must have run with data before either box loses
                 ' focus. SetView already runs this calculation once when it returns True.
@@ -212,6 +213,9 @@ Public Class ucl420107H02P01V01_Value_03
 
     Dim Data As Entity.T070DpcPlnTrxHer.T070DpcPlnTrxData
 
+    ' SetView が上書きする前の daibiki_sbt
+    Private m_OrgDaibikiSbt As String
+
     ''' <summary>
     ''' 画面表示処理
     ''' </summary>
@@ -221,6 +225,7 @@ Public Class ucl420107H02P01V01_Value_03
 
         Dim blData As New DataTable
         Data = argData
+        m_OrgDaibikiSbt = Data.Head.daibiki_sbt
 
         ' Only com_member_id is tested, but all three IDs are filled together.
         If Data.Head.com_member_id = String.Empty Then
