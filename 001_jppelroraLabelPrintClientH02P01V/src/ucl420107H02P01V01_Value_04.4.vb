@@ -387,6 +387,8 @@ Partial Public Class ucl420107H02P01V01_Value_04
             ' NG 空白
             txtTodoke_kyokudome_zip.Text = String.Empty
             lblTodoke_kyokudome.Text = String.Empty
+            kyokudomeRow.OBsPslNum = String.Empty
+            kyokudomeRow.OBsAdr = String.Empty
         End If
 
         'SubYubingyoRowを代入する
