@@ -172,12 +172,13 @@ Public Class ucl420107H02P01V01_Value_04_01
 
 
         '既に住所が有効である為、郵便番号ボタンでは取得先IDを取得する処理は行わない方向になった為
+        mBaseRow = JISUtility.ConvertZipToJis(strSubsituteZip)
         If GetString(mBaseRow.AllPfcNme).Trim() = String.Empty Then
             Return
         End If
 
         '       キー郵便番号から住所の取得
-        Dim WENG As Entity.T021PostalCodeList.PostalRow = JISUtility.ConvertZipToJis(Me.txtTodoke_kokyaku_zip.Value.ToString.Replace("-", "").Replace("_", ""))
+        Dim WENG As Entity.T021PostalCodeList.PostalRow = mBaseRow
 
         ' The typed zip is kept when the lookup returns none.
         If WENG.PslNum <> String.Empty Then
