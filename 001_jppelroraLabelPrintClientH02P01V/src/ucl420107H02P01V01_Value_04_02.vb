@@ -357,6 +357,7 @@ Public Class ucl420107H02P01V01_Value_04_02
                 End If
             End If
         End If
+        frm.Dispose()
 
     End Sub
 #End Region
@@ -598,6 +599,8 @@ Public Class ucl420107H02P01V01_Value_04_02
         Else
             Me.txtTodoke_kyokudome_zip.Text = String.Empty
             Me.lblTodoke_kyokudome.Text = String.Empty
+            OfficeRow.OBsPslNum = String.Empty
+            OfficeRow.OBsAdr = String.Empty
         End If
 
         '画面情報をVO/VOへ移送
@@ -720,6 +723,7 @@ Public Class ucl420107H02P01V01_Value_04_02
             End If
 
         End If
+        frmHs.Dispose()
     End Sub
 
     Private Sub chkTodoke_kyokudome_kbn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTodoke_kyokudome_kbn.CheckedChanged
