@@ -301,7 +301,7 @@ Public Class ucl420107H02P01V01_Value_05
         Dim Row As T021PostalCodeList.PostalRow
         Row = New T021PostalCodeList.PostalRow
         '住所選択画面表示
-        Dim dlg As New SubJyusyoForm(SubJyusyoForm.SEARCH_TYPE.JIS, Me.txtGoirai_kokyaku_tel.Text, Me.txtGoirai_kokyaku_adr1.Text, Me.txtGoirai_kokyaku_adr2.Text, Me.txtGoirai_kokyaku_adr3.Text)
+        Using dlg As New SubJyusyoForm(SubJyusyoForm.SEARCH_TYPE.JIS, Me.txtGoirai_kokyaku_tel.Text, Me.txtGoirai_kokyaku_adr1.Text, Me.txtGoirai_kokyaku_adr2.Text, Me.txtGoirai_kokyaku_adr3.Text)
         ' Cancelling or closing the dialog changes nothing.
         If dlg.ShowDialog() = DialogResult.OK Then
             '選択された住所を再設定
@@ -319,6 +319,7 @@ Public Class ucl420107H02P01V01_Value_05
                 If Me.txtGoirai_kokyaku2_nm.Enabled = True Then Me.txtGoirai_kokyaku2_nm.Text = String.Empty
             End If
         End If
+        End Using
     End Sub
 
     '''<summary>
