@@ -281,9 +281,11 @@ Public Class ucl420107H02P01V01_Value_05_02
             Exit Sub
         End If
 
-        ' The box is cleared before the master lookup, even when it is disabled. If that lookup
-        ' finds nothing, the postal code ends up empty rather than keeping the earlier value.
-        txtGoirai_kokyaku_zip.Text = String.Empty
+        ' The box is cleared before the master lookup only while it is enabled. If that lookup
+        ' finds nothing, an enabled box ends up empty rather than keeping the earlier value.
+        If txtGoirai_kokyaku_zip.Enabled Then
+            txtGoirai_kokyaku_zip.Text = String.Empty
+        End If
 
         '郵便番号情報を取得する.
         stPostal = JISUtility.ConvertJisToZip(txtGoirai_kokyaku_adr1.Text.Trim, _
