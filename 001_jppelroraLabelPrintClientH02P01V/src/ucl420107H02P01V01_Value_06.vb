@@ -30,7 +30,7 @@ Public Class ucl420107H02P01V01_Value_06
     ''' </summary>
     Private Sub btnKiji1_nm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
             Handles btnKiji1_nm.Click
-        Dim dia As SubAtcMstForm = New SubAtcMstForm()
+        Using dia As SubAtcMstForm = New SubAtcMstForm()
         Dim ret As T070AtcMst.ProductRow = Nothing
         ' ret is read only on OK; any other result leaves the field's text unchanged.
         If dia.showSubDialog(ret) = System.Windows.Forms.DialogResult.OK Then
@@ -38,6 +38,7 @@ Public Class ucl420107H02P01V01_Value_06
         Else
             Return
         End If
+        End Using
     End Sub
 #End Region
 
@@ -47,13 +48,14 @@ Public Class ucl420107H02P01V01_Value_06
     ''' </summary>
     Private Sub btnKiji2_nm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
             Handles btnKiji2_nm.Click
-        Dim dia As SubAtcMstForm = New SubAtcMstForm()
+        Using dia As SubAtcMstForm = New SubAtcMstForm()
         Dim ret As T070AtcMst.ProductRow = Nothing
         If dia.showSubDialog(ret) = System.Windows.Forms.DialogResult.OK Then
             txtKiji2_nm.Text = ret.kiji_nm
         Else
             Return
         End If
+        End Using
     End Sub
 #End Region
 
