@@ -376,10 +376,11 @@ Partial Public Class ucl420107H02P01V01_Value_07
     ''-----------------------------------------'
     Private Sub btnOrder_ymd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOrder_ymd.Click
         'サブカレンダー呼び出し
-        Dim calendarForm As New SubDateForm
-        ' Cancelling or closing the calendar leaves the order date unchanged.
-        If calendarForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            txtOrder_ymd.Value = calendarForm.SelectDate
-        End If
+        Using calendarForm As New SubDateForm
+            ' Cancelling or closing the calendar leaves the order date unchanged.
+            If calendarForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                txtOrder_ymd.Value = calendarForm.SelectDate
+            End If
+        End Using
     End Sub
 End Class
