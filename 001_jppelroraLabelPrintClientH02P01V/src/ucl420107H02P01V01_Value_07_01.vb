@@ -335,10 +335,11 @@ Public Class ucl420107H02P01V01_Value_07_01
     ''' </summary>
     Private Sub btnOrder_ymd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOrder_ymd.Click
 
-        Dim frm As New SubDateForm
-        If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Me.txtOrder_ymd.Value = frm.SelectDate
-        End If
+        Using frm As New SubDateForm
+            If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                Me.txtOrder_ymd.Value = frm.SelectDate
+            End If
+        End Using
 
     End Sub
 End Class
