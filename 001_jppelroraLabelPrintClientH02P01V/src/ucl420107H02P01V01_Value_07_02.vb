@@ -380,6 +380,7 @@ Public Class ucl420107H02P01V01_Value_07_02
             ' The date is set only on OK; cancelling keeps the current value.
             Me.txtOrder_ymd.Value = frmDate.SelectDate
         End If
+        frmDate.Dispose()
     End Sub
 
 End Class
