@@ -285,6 +285,7 @@ Public Class ucl420107H02P01V01_Value_07_03
             ' Only OK writes the date, so cancelling leaves the box unchanged.
             txtOrder_ymd.Value = form.SelectDate
         End If
+        form.Dispose()
 
     End Sub
 
