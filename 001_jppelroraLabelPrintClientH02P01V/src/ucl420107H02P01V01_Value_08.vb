@@ -98,12 +98,13 @@ Partial Public Class ucl420107H02P01V01_Value_08
     End Sub
 
     Private Sub btnHaitatsushitei_ymd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHaitatsushitei_ymd.Click
-        Dim dlg As New jp.pelrora.LabelPrintClient.Z01I01V01.SubDateForm
-        Dim ret As DialogResult = dlg.ShowDialog()
-        ' Only OK writes the date, so cancelling the picker keeps any date already entered.
-        If ret = Windows.Forms.DialogResult.OK Then
-            Me.txtHaitatsushitei_ymd.Value = dlg.SelectDate
-        End If
+        Using dlg As New jp.pelrora.LabelPrintClient.Z01I01V01.SubDateForm
+            Dim ret As DialogResult = dlg.ShowDialog()
+            ' Only OK writes the date, so cancelling the picker keeps any date already entered.
+            If ret = Windows.Forms.DialogResult.OK Then
+                Me.txtHaitatsushitei_ymd.Value = dlg.SelectDate
+            End If
+        End Using
     End Sub
 
     ''' <summary>
