@@ -83,12 +83,13 @@ Partial Public Class ucl420107H02P01V01_Value_08_01
     Private Sub btnHaitatsushitei_ymd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHaitatsushitei_ymd.Click
 
         'カレンダーの表示
-        Dim form As New SubDateForm
+        Using form As New SubDateForm
 
-        ' Only OK writes the picked date, so cancelling keeps the current value.
-        If form.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            txtHaitatsushitei_ymd.Value = form.SelectDate
-        End If
+            ' Only OK writes the picked date, so cancelling keeps the current value.
+            If form.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                txtHaitatsushitei_ymd.Value = form.SelectDate
+            End If
+        End Using
     End Sub
 
     Private Sub CmbAddService_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbAddService.SelectedIndexChanged
