@@ -59,12 +59,13 @@ Public Class ucl420107H02P01V01_Value_11_01
 #Region "集荷希望日ボタン押下処理"
     Private Sub btnSyuka_ymd_Click(sender As System.Object, e As System.EventArgs) Handles btnSyuka_ymd.Click
 
-        Dim Frm As New SubDateForm
-        ' ダイアログを表示する
-        If Frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Only an OK result copies the date, so cancelling keeps the current value.
-            txtSyuka_ymd.Value = Frm.SelectDate
-        End If
+        Using Frm As New SubDateForm
+            ' ダイアログを表示する
+            If Frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                ' Only an OK result copies the date, so cancelling keeps the current value.
+                txtSyuka_ymd.Value = Frm.SelectDate
+            End If
+        End Using
 
     End Sub
 
