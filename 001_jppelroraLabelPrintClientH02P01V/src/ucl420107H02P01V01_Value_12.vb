@@ -431,7 +431,7 @@ Partial Public Class ucl420107H02P01V01_Value_12
     ''' </remarks>
     Public Sub ClearView()
         ' Only the stored codes and the mode are reset here; the text boxes keep their contents.
-        If Me.txtSyuka_iraisaki_tensho_cd.Text.Trim = String.Empty And Me.cmbLin_shop_cop_cd.SelectedIndex = 1 Then
+        If Me.txtSyuka_iraisaki_tensho_cd.Text.Trim = String.Empty And Me.cmbLin_shop_cop_cd.SelectedIndex = -1 Then
             lin_shop_cop_cd = String.Empty
             lin_shop_cd = String.Empty
             syuka_renkei_kbn = "0"
@@ -553,11 +553,12 @@ Partial Public Class ucl420107H02P01V01_Value_12
     End Sub
 
     Private Sub btnSyuka_ymd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSyuka_ymd.Click
-        Dim dlg As New SubDateForm
-        If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' The date is replaced only on OK; cancelling keeps the current value.
-            Me.txtSyuka_ymd.Value = dlg.SelectDate
-        End If
+        Using dlg As New SubDateForm
+            If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+                ' The date is replaced only on OK; cancelling keeps the current value.
+                Me.txtSyuka_ymd.Value = dlg.SelectDate
+            End If
+        End Using
     End Sub
 
 #End Region
