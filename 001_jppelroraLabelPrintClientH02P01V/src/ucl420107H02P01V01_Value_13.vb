@@ -109,10 +109,11 @@ Partial Public Class ucl420107H02P01V01_Value_13
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub btnPlay_ymd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlay_ymd.Click
-        Dim sf As New jp.pelrora.LabelPrintClient.Z01I01V01.SubDateForm
-        If sf.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Me.txtPlay_ymd.Value = sf.SelectDate
-        End If
+        Using sf As New jp.pelrora.LabelPrintClient.Z01I01V01.SubDateForm
+            If sf.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                Me.txtPlay_ymd.Value = sf.SelectDate
+            End If
+        End Using
     End Sub
 
 #End Region
@@ -126,20 +127,21 @@ Partial Public Class ucl420107H02P01V01_Value_13
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub btnFukurosyuka_ymd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFukurosyuka_ymd.Click
-        Dim sf As New jp.pelrora.LabelPrintClient.Z01I01V01.SubDateForm
-        If sf.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Me.txtFukurosyuka_ymd.Value = sf.SelectDate
-            Me.txtFukurosyuka_ymd.SetFocus()
-            ' Sends Shift+Enter to the return pickup date field while that field has focus, so the
-            ' field handles the key as if the user had typed it.
-            SendKeys.Send("+{Enter}")
-            ' Processes the queued keystroke now, so it reaches the date field before focus moves
-            ' back to the button.
-            Windows.Forms.Application.DoEvents()
+        Using sf As New jp.pelrora.LabelPrintClient.Z01I01V01.SubDateForm
+            If sf.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                Me.txtFukurosyuka_ymd.Value = sf.SelectDate
+                Me.txtFukurosyuka_ymd.SetFocus()
+                ' Sends Shift+Enter to the return pickup date field while that field has focus, so the
+                ' field handles the key as if the user had typed it.
+                SendKeys.Send("+{Enter}")
+                ' Processes the queued keystroke now, so it reaches the date field before focus moves
+                ' back to the button.
+                Windows.Forms.Application.DoEvents()
 
-            Me.btnFukurosyuka_ymd.SetFocus()
+                Me.btnFukurosyuka_ymd.SetFocus()
 
-        End If
+            End If
+        End Using
     End Sub
 
 #End Region
