@@ -49,9 +49,10 @@ Public Class ucl420107H02P01V01_Value_17
             End If
         Next i
 
-        ' Requires the grid to be bound to a DataTable, which SetInitData sets up. Commits the
+        ' When the grid is bound to a DataTable, which SetInitData sets up, commits the
         ' removals so the rows are not kept as pending deletions.
-        CType(grid.DataSource, DataTable).AcceptChanges()
+        Dim srcTable As DataTable = TryCast(grid.DataSource, DataTable)
+        If srcTable IsNot Nothing Then srcTable.AcceptChanges()
     End Sub
 
     ''' <summary>
