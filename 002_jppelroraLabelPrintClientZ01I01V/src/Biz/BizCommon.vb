@@ -177,9 +177,10 @@ Public Class BizCommon
 
 
         '郵便種別が書留、本人限定受取は「1：個別」
-        If DpcPlnTrxHerData.Head.yubin_sbt <> "0" Then
-            ' yubin_sbt is compared raw here, while the key below maps Nothing or blank to "0". A
-            ' blank value therefore forces "1" here yet is looked up as "0".
+        If Core.ReplaceNullValueAsString(DpcPlnTrxHerData.Head.yubin_sbt, "").Trim <> "" _
+            AndAlso Core.ReplaceNullValueAsString(DpcPlnTrxHerData.Head.yubin_sbt, "").Trim <> "0" Then
+            ' yubin_sbt is read here as the key below reads it, so Nothing or blank counts as "0"
+            ' and does not force "1".
             PodStg_MtmCctPstUse = "1"
         End If
 
@@ -426,7 +427,8 @@ Public Class BizCommon
         End If
 
         '郵便種別が書留、本人限定受取は「1：個別」
-        If DpcPlnTrxHerData.Head.yubin_sbt <> "0" Then
+        If Core.ReplaceNullValueAsString(DpcPlnTrxHerData.Head.yubin_sbt, "").Trim <> "" _
+            AndAlso Core.ReplaceNullValueAsString(DpcPlnTrxHerData.Head.yubin_sbt, "").Trim <> "0" Then
             PodStg_MtmCctPstUse = "1"
         End If
 
@@ -655,7 +657,8 @@ ByRef MemberBch As DataTable _
         End If
 
         '郵便種別が書留、本人限定受取は「1：個別」
-        If DpcPlnTrxHerData.Head.yubin_sbt <> "0" Then
+        If Core.ReplaceNullValueAsString(DpcPlnTrxHerData.Head.yubin_sbt, "").Trim <> "" _
+            AndAlso Core.ReplaceNullValueAsString(DpcPlnTrxHerData.Head.yubin_sbt, "").Trim <> "0" Then
             PodStg_MtmCctPstUse = "1"
         End If
 
@@ -905,7 +908,8 @@ DataTable, ByRef ChrCod As DataTable _
         End If
 
         '郵便種別が書留、本人限定受取は「1：個別」
-        If DpcPlnTrxHerData.Head.yubin_sbt <> "0" Then
+        If Core.ReplaceNullValueAsString(DpcPlnTrxHerData.Head.yubin_sbt, "").Trim <> "" _
+            AndAlso Core.ReplaceNullValueAsString(DpcPlnTrxHerData.Head.yubin_sbt, "").Trim <> "0" Then
             PodStg_MtmCctPstUse = "1"
         End If
 
