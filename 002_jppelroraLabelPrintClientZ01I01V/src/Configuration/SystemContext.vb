@@ -512,6 +512,7 @@ Namespace Configuration
                     sb.AppendLine(SystemContext.ComPcID)
                     sb.AppendLine()
 
+                    If row IsNot Nothing Then
                     sb.AppendLine("■ＤＢ種別")
                     If (String.IsNullOrEmpty(DBHelper.GetString(row("db_sbt")))) Then
                         sb.AppendLine("")
@@ -572,6 +573,7 @@ Namespace Configuration
                         End If
                     End If
                     sb.AppendLine()
+                    End If
 
                     sb.AppendLine("■インストールファイル")
                     sb.AppendLine(GetFolderInfo(Application.StartupPath, fileName))
@@ -695,6 +697,7 @@ Namespace Configuration
                         Dim oldPath As String = mdbPath & ".old"
 
                         Dim fname As String = mdbPath
+                        Dim moved As Boolean = False
 
                         Try
                             If System.IO.File.Exists(oldPath) = True Then
@@ -702,8 +705,15 @@ Namespace Configuration
                             End If
 
                             System.IO.File.Move(fname, oldPath)
+                            moved = True
 
                             dbEngine.CompactDatabase(oldPath, fname, ";LANGID=0x0411;CP=932;COUNTRY=0", Microsoft.Office.Interop.Access.Dao.DatabaseTypeEnum.dbVersion120, ";pwd=<password>")
+                        Catch
+                            If moved Then
+                                If System.IO.File.Exists(fname) Then System.IO.File.Delete(fname)
+                                System.IO.File.Move(oldPath, fname)
+                            End If
+                            Throw
                         Finally
                         End Try
 
