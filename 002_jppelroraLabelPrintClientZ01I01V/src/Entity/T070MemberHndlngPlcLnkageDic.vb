@@ -7,7 +7,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 Namespace Entity
 ''' <summary>
 ''' Shared query helpers over T070MemberHndlngPlcLnkageDic. Except FindByPrimaryKey, each method
-''' filters on the logged-in IDs held in SystemContext, and every method except CheckPaySaki
+''' filters on the logged-in IDs held in SystemContext, and every method
 ''' disposes its query in Finally.
 ''' </summary>
 Public Class T070MemberHndlngPlcLnkageDic
@@ -350,6 +350,8 @@ Public Class T070MemberHndlngPlcLnkageDic
             End If
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not PstmData Is Nothing Then PstmData.Dispose()
         End Try
         Return bolRet
     End Function
