@@ -44,6 +44,10 @@ Public Class T070MemberLinDic
             Throw ex
         End Try
 
+        If Not PstmData Is Nothing Then
+            PstmData.Dispose()
+        End If
+
         Return FirstRow
     End Function
 
