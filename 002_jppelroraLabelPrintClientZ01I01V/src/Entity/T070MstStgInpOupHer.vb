@@ -224,6 +224,7 @@ Namespace Entity
                         i = i + 1
                     Next
                     sbSQL.AppendLine(") ")
+                    If pQuery IsNot Nothing Then pQuery.Dispose()
                     pQuery = dAccess.CreatePreparedQuery(sbSQL.ToString)
                     pQuery.ExecuteNoQuery()
                 Next
@@ -399,12 +400,16 @@ Namespace Entity
                 sbSQL.AppendLine("	ORDER BY TMD.ORDER_NO ")
             End If
 
+            Dim pQuery As PreparedQuery = Nothing
             Try
-                Dim pQuery As PreparedQuery = Nothing
                 pQuery = dAccess.CreatePreparedQuery(sbSQL.ToString())
                 pQuery.Fill(returnTable)
             Catch ex As Exception
                 Throw ex
+            Finally
+                If pQuery IsNot Nothing Then
+                    pQuery.Dispose()
+                End If
             End Try
             Return returnTable
         End Function
