@@ -283,7 +283,7 @@ Namespace Entity
                 'レコード.郵便種別コード="0" and レコード. 配達指定（存置）区分<>"" and レコード. 配達指定（存置）区分<>"XX" ⇒
                 '印刷ラベル設定.配達指定（存置）指定区分="1"
                 If argData.Head.yubin_sbt = "0" Then
-                    If argData.Head.haitatsushitei_zon_kbn.Trim <> "" OrElse DBHelper.GetString(argData.Head.haitatsushitei_zon_kbn).Trim <> "00" Then
+                    If argData.Head.haitatsushitei_zon_kbn.Trim <> "" AndAlso DBHelper.GetString(argData.Head.haitatsushitei_zon_kbn).Trim <> "00" Then
                         rowCatpro.haitatsushitei_zon_shitei_kbn = "1"
                     Else
                         rowCatpro.haitatsushitei_zon_shitei_kbn = "0"
@@ -599,6 +599,7 @@ Namespace Entity
                 'ver306 ModifiedEnd 日付範囲の評価方法を修正
                 sb.AppendLine(" AND label.com_member_id  = " & SqlHelper.GetSqlCharForString(SystemContext.ComMemberID))
                 sb.AppendLine(" AND label.com_pc_id      = " & SqlHelper.GetSqlCharForString(SystemContext.ComPcID))
+                sb.AppendLine(" AND label.login_group_id = " & SqlHelper.GetSqlCharForString(SystemContext.LoginGroupID))
                 sb.AppendLine(" AND label.login_user_id  = " & SqlHelper.GetSqlCharForString(SystemContext.LoginUserID))
                 sb.AppendLine(" AND label.use_kbn  = '1' ")
 
@@ -798,7 +799,7 @@ Namespace Entity
 
         ''' <summary>
         ''' Builds the SQL for selectOkurijyoGroupList: distinct layout numbers valid today for the
-        ''' current member, PC and user with use_kbn '1'. Each key goes through GetSqlCharForString
+        ''' current member, PC, login group and user with use_kbn '1'. Each key goes through GetSqlCharForString
         ''' before it enters the IN list.
         ''' </summary>
         Private Shared Function selectOkurijyoGroupListSql(ByVal ParamArray keys As String()) As String
@@ -822,6 +823,7 @@ Namespace Entity
             sb.Append(" where ")
             sb.Append("label.com_member_id = " & SqlHelper.GetSqlCharForString(SystemContext.ComMemberID))
             sb.Append(" and label.com_pc_id = " & SqlHelper.GetSqlCharForString(SystemContext.ComPcID))
+            sb.Append(" and label.login_group_id = " & SqlHelper.GetSqlCharForString(SystemContext.LoginGroupID))
             sb.Append(" and label.login_user_id = " & SqlHelper.GetSqlCharForString(SystemContext.LoginUserID))
             sb.Append(" and " & SqlHelper.GetSqlCharForString(Date.Now.ToString("yyyyMMdd")) & " between label.RcdAplSttYmd and label.RcdAplTmtYmd")
             sb.Append(" and " & SqlHelper.GetSqlCharForString(Date.Now.ToString("yyyyMMdd")) & " between label.RcdAplSttYmd and label.RcdAplTmtYmd")
