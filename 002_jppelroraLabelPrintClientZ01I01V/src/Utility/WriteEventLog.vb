@@ -35,14 +35,18 @@ Namespace Utility
                 EventLog.CreateEventSource(uSourceName, uLogName)
             End If
 
-            oEventLog.Log = uLogName
-            oEventLog.Source = uSourceName
+            Try
+                oEventLog.Log = uLogName
+                oEventLog.Source = uSourceName
 
-            If argIsError = True Then
-                oEventLog.WriteEntry(uLogMsg, EventLogEntryType.[Error])
-            Else
-                oEventLog.WriteEntry(uLogMsg, EventLogEntryType.Information)
-            End If
+                If argIsError = True Then
+                    oEventLog.WriteEntry(uLogMsg, EventLogEntryType.[Error])
+                Else
+                    oEventLog.WriteEntry(uLogMsg, EventLogEntryType.Information)
+                End If
+            Finally
+                oEventLog.Dispose()
+            End Try
 
             ' Lets the form process pending window messages before returning.
             Application.DoEvents()
