@@ -32,7 +32,7 @@ Namespace Utility
 
             Dim LogDate As New DateTime
 
-            Dim fs As IO.FileStream
+            Dim fs As IO.FileStream = Nothing
 
             Dim HelpLink As String = ""
             Dim InnerException As String = ""
@@ -82,6 +82,10 @@ Namespace Utility
             Catch ex As Exception
                 ' Failures to write the trace are passed on to the caller, not ignored.
                 Throw (ex)
+            Finally
+                If fs IsNot Nothing Then
+                    fs.Close()
+                End If
             End Try
 
         End Sub
