@@ -488,6 +488,7 @@ Partial Public Class Frm420107H02P01V01_3
             .SetView()
 
         End With
+        fmto.Dispose()
 
     End Sub
 
@@ -509,6 +510,7 @@ Partial Public Class Frm420107H02P01V01_3
                 Ucl420107H02P01V01_Value_041.SetControls(False)
                 MessageBox.Show("お届け先グループコード入力時は運賃計算できません。", "確認", MessageBoxButtons.OK, ICON)
             End If
+            fmto.Dispose()
         End With
 
     End Sub

@@ -372,6 +372,7 @@ Partial Public Class Frm420107H02P01V01_4
             End If
             .SetView()
         End With
+        sub_form.Dispose()
     End Sub
 
     ''' <summary>
@@ -395,6 +396,7 @@ Partial Public Class Frm420107H02P01V01_4
                 MessageBox.Show("お届け先グループコード入力時は運賃計算できません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         End With
+        sub_form.Dispose()
     End Sub
 
 #End Region

@@ -116,6 +116,7 @@ Partial Public Class Frm420107H02P01V01_5
             ' SetView runs whether the dialog was confirmed or cancelled.
             .SetView()
         End With
+        childForm.Dispose()
     End Sub
 
 
@@ -137,6 +138,7 @@ Partial Public Class Frm420107H02P01V01_5
                 MessageBox.Show(snBody, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
             End If
+            childForm.Dispose()
         End With
     End Sub
 

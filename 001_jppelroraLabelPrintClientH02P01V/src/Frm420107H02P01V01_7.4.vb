@@ -231,6 +231,7 @@ Partial Public Class Frm420107H02P01V01_7
             End If
             .SetView()
         End With
+        nameSelForm.Dispose()
     End Sub
 #End Region
 
@@ -259,6 +260,7 @@ Partial Public Class Frm420107H02P01V01_7
                 ' お届け先グループコード入力時は運賃計算しないように、メッセージを表示する。
                 MessageBox.Show("お届け先グループコード入力時は運賃計算できません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
+            nameSelForm.Dispose()
         End With
     End Sub
 #End Region
