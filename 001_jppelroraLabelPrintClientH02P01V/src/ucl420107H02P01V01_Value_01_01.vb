@@ -94,6 +94,7 @@ Public Class ucl420107H02P01V01_Value_01_01
             IsTextChange = True
             txtHaisoyoteidd_ymd.Value = subHaisoyoteiDateForm.SelectDate
         End If
+        subHaisoyoteiDateForm.Dispose()
     End Sub
 
     ''' <summary>
@@ -108,6 +109,7 @@ Public Class ucl420107H02P01V01_Value_01_01
         If result = Windows.Forms.DialogResult.OK Then
             txtSyukka_kigen_ymd.Value = frmSubDate.SelectDate
         End If
+        frmSubDate.Dispose()
     End Sub
 
     ''' <summary>
@@ -122,6 +124,7 @@ Public Class ucl420107H02P01V01_Value_01_01
         If result = Windows.Forms.DialogResult.OK Then
             txtTochaku_kigen_ymd.Value = frmSubDate.SelectDate
         End If
+        frmSubDate.Dispose()
     End Sub
 
     ''' <summary>

@@ -309,6 +309,7 @@ Partial Public Class ucl420107H02P01V01_Value_04
             End If
 
         End If
+        frm.Dispose()
 
     End Sub
 
@@ -404,6 +405,7 @@ Partial Public Class ucl420107H02P01V01_Value_04
 
 
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub btnTodoke_kokyaku_tel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

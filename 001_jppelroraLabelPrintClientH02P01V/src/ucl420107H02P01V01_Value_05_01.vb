@@ -372,6 +372,7 @@ Partial Public Class ucl420107H02P01V01_Value_05_01
             End If
 
         End If
+        frm.Dispose()
 
     End Sub
 

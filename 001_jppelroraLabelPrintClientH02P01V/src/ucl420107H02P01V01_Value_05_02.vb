@@ -400,6 +400,7 @@ Public Class ucl420107H02P01V01_Value_05_02
                 End If
             End If
         End If
+        frm.Dispose()
 
     End Sub
 

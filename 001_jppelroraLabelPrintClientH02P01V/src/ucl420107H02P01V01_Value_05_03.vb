@@ -321,6 +321,7 @@ Public Class ucl420107H02P01V01_Value_05_03
                 End If
             End If
         End If
+        Jyusyo.Dispose()
     End Sub
 
     Private Sub btnGoirai_kokyaku_tel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -139,6 +139,7 @@ Public Class ucl420107H02P01V01_Value_08_02
         If frm.ShowDialog = DialogResult.OK Then
             txtHaitatsushitei_ymd.Value = frm.SelectDate
         End If
+        frm.Dispose()
     End Sub
 
     ''' <summary>
