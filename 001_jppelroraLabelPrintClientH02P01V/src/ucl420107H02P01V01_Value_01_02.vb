@@ -80,6 +80,7 @@ Public Class ucl420107H02P01V01_Value_01_02
             Me.txtHaisoyoteidd_ymd.Value = frmDay.SelectDate
 
         End If
+        frmDay.Dispose()
 
     End Sub
 
