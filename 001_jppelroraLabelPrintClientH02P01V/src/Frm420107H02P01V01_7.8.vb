@@ -410,11 +410,12 @@ Partial Public Class Frm420107H02P01V01_7
 #Region " 運賃計算 "
 
     ''' <summary>
-    ''' After the group-code warning, the charge calculation still runs.
+    ''' After the group-code warning, the charge calculation does not run.
     ''' </summary>
     Private Sub CalculateUnchinAction(ByVal sender As Object, ByVal e As EventArgs)
         If Ucl420107H02P01V01_Value_141.txtTodoke_group_cd.Text <> String.Empty Then
             MessageBox.Show("お届け先グループコード入力時は運賃計算できません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
         End If
         Me.Cursor = Cursors.WaitCursor
         ' Exceptions are logged and swallowed, so the user sees no error and the charge fields may
