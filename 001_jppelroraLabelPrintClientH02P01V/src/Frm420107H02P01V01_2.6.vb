@@ -501,7 +501,6 @@ Partial Public Class Frm420107H02P01V01_2
         Dim shohin_jyuryo_int As Integer = 0
         ' A weight that cannot be parsed sends 0 whatever the mail type.
         If Integer.TryParse(shohin_jyuryo_amn, NumberStyles.Any, CultureInfo.CurrentCulture, shohin_jyuryo_int) Then
-            shohin_jyuryo_int = Integer.Parse(shohin_jyuryo_amn.Replace(",", ""))
             ' Weight is in grams and checked per mail type. With the non-standard flag set, type 1
             ' always sends 0 and types 3 and 8 send 0 above 4000. Without the flag, types 1, 3 and
             ' 8 send 0 above 1000, and types 2 and 7 send 0 above 50. Over-limit weight becomes 0
