@@ -110,9 +110,9 @@ Partial Public Class Frm420107H02P01V01_5
 
                     Dim CustomerNo As String = DBHelper.GetString(Ucl420107H02P01V01_Value_11_011.cmbSaki_com_member_id.SelectedValue)
                     ' The selected value must contain at least one comma. It is split into two
-                    ' parts, for example "A,B" gives "A" and "B". A value with no comma,
-                    ' including an empty one, throws IndexOutOfRangeException.
-                    If T070MemberDic.GetFrzUtlPbyFlg(CustomerNo.Split(","c)(0), CustomerNo.Split(","c)(1)) = False Then
+                    ' parts, for example "A,B" gives "A" and "B". A non-empty value with no
+                    ' comma throws IndexOutOfRangeException; an empty one skips the lookup.
+                    If Not CustomerNo.Equals(String.Empty) AndAlso T070MemberDic.GetFrzUtlPbyFlg(CustomerNo.Split(","c)(0), CustomerNo.Split(","c)(1)) = False Then
                         ' When the customer may not use this cold-storage option, it is
                         ' disabled and the check moves to sbt0, so a disabled option never
                         ' stays selected.

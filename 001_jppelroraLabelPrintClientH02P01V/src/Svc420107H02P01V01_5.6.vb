@@ -58,9 +58,9 @@ Partial Public Class Svc420107H02P01V01_5 : Inherits ServiceBase
 
         Dim intSakiComMemberId As String = DBHelper.GetString(m_form.Ucl420107H02P01V01_Value_11_011.cmbSaki_com_member_id.SelectedValue)
         '送り先の凍結状態判定
-        If Z01I01V01.Entity.T070MemberDic.GetFrzUtlPbyFlg(intSakiComMemberId.Split(",")(0), intSakiComMemberId.Split(",")(1)) = False Then
-            ' The selected value must contain a comma, because both parts of the split are passed
-            ' to the lookup; a value without a comma throws IndexOutOfRangeException. When the
+        If Not intSakiComMemberId.Equals(String.Empty) AndAlso Z01I01V01.Entity.T070MemberDic.GetFrzUtlPbyFlg(intSakiComMemberId.Split(",")(0), intSakiComMemberId.Split(",")(1)) = False Then
+            ' A non-empty selected value must contain a comma, because both parts of the split
+            ' are passed to the lookup; without one it throws IndexOutOfRangeException. When the
             ' lookup returns False, Horei 2 is disabled whatever the Select block above set.
             m_form.Ucl420107H02P01V01_Value_07_021.rdoHorei_sbt2.Enabled = False
         End If
@@ -116,7 +116,7 @@ Partial Public Class Svc420107H02P01V01_5 : Inherits ServiceBase
 
                 Dim intSakiComMemberId As String = DBHelper.GetString(m_form.Ucl420107H02P01V01_Value_11_011.cmbSaki_com_member_id.SelectedValue)
                 '送り先の凍結状態判定
-                If Z01I01V01.Entity.T070MemberDic.GetFrzUtlPbyFlg(intSakiComMemberId.Split(",")(0), intSakiComMemberId.Split(",")(1)) = False Then
+                If Not intSakiComMemberId.Equals(String.Empty) AndAlso Z01I01V01.Entity.T070MemberDic.GetFrzUtlPbyFlg(intSakiComMemberId.Split(",")(0), intSakiComMemberId.Split(",")(1)) = False Then
                     m_form.Ucl420107H02P01V01_Value_07_021.rdoHorei_sbt2.Enabled = False
                 End If
 
