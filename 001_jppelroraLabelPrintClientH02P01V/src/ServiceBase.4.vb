@@ -334,6 +334,8 @@ Partial Public Class ServiceBase
                             MessageBox.Show(MessageManger.GetMessage("E0742019048", _
                                         New String() {}), _
                                         "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            dataAccess.Rollback()
+                            Return False
                         End If
                     Else
                         WriteTraceLog.Write("論理矛盾", "支店連携可否区分が取得できませんでした。")
