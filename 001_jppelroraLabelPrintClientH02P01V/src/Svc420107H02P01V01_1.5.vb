@@ -153,15 +153,18 @@ Partial Public Class Svc420107H02P01V01_1
         Call GetData(tempData, 1)
 
         isOk = InsertData(tempData)
-        ' For two or more parcels, isOk is replaced by the result of UpdateT070WrkTblFwdDat, so
-        ' the value returned is that of the second step.
+        ' For two or more parcels, isOk is combined with the UpdateT070WrkTblFwdDat result, so
+        ' the value returned is True only when both steps succeed.
         If DBHelper.GetInt(tempData.Head.yuso_kosu) >= 2 Then
-            isOk = UpdateT070WrkTblFwdDat()
+            isOk = UpdateT070WrkTblFwdDat() And isOk
         End If
 
         ' The saved parcel count is kept as text so that UpdateData can tell whether the user
         ' changed it.
         yuso_kosu = DBHelper.GetInt(tempData.Head.yuso_kosu).ToString()
+        If Me.yuso_kosu = "0" Then
+            Me.yuso_kosu = ""
+        End If
         ' compareRow is reloaded after every save, whether or not the save succeeded.
         Call GetData(compareRow, 2)
         Return isOk
@@ -181,8 +184,8 @@ Partial Public Class Svc420107H02P01V01_1
             If rtn = Windows.Forms.DialogResult.OK Then
 
                 isOk = UpdateData(tempData)
-                ' isOk here holds only the result of UpdateT070WrkTblFwdDatForMerge.
-                isOk = UpdateT070WrkTblFwdDatForMerge(tempData)
+                ' isOk here holds the update result combined with UpdateT070WrkTblFwdDatForMerge.
+                isOk = UpdateT070WrkTblFwdDatForMerge(tempData) And isOk
             Else
 
                 ' Cancelling returns before yuso_kosu and compareRow are refreshed, so nothing is
@@ -195,7 +198,7 @@ Partial Public Class Svc420107H02P01V01_1
 
         yuso_kosu = DBHelper.GetInt(tempData.Head.yuso_kosu).ToString()
         ' A count of zero is kept as an empty string, so the next comparison matches an empty
-        ' count field rather than "0". InsertData does not apply this rule.
+        ' count field rather than "0".
         If Me.yuso_kosu = "0" Then
             Me.yuso_kosu = ""
         End If

@@ -471,17 +471,18 @@ Partial Public Class Svc420107H02P01V01_3
         GetData(tempData, 1)       ' 処理データの作成
         blnRtn = InsertData(tempData)
 
-        ' A count of 2 or more also writes the forwarding-label work table. The result of that
-        ' write replaces the insert result in blnRtn.
+        ' A count of 2 or more also writes the forwarding-label work table. blnRtn stays True
+        ' only when both the insert and that write succeed.
         If DBHelper.GetInt(tempData.Head.yuso_kosu) >= 2 Then
             '20240625 UPD CHANGE START（流改）Jira⑩1097
             '送り状関連テーブルへの登録作成
-            blnRtn = UpdateT070WrkTblFwdDat()
+            blnRtn = blnRtn AndAlso UpdateT070WrkTblFwdDat()
             '20240625 UPD CHANGE END（流改）Jira⑩1097
         End If
         ' The saved count is remembered as a string for the change check in UpdateData. For
         ' example, a count of 3 is stored as "3".
         yuso_kosu = DBHelper.GetInt(tempData.Head.yuso_kosu).ToString
+        If yuso_kosu = "0" Then yuso_kosu = ""
         ' compareRow is refreshed in mode 2 after the save. The JIS getters below read from that
         ' row.
         GetData(compareRow, 2)
@@ -507,7 +508,7 @@ Partial Public Class Svc420107H02P01V01_3
                 '送り状枝番毎、頭の送り状データの（軽量承諾有無区分、小包コード）更新
                 blnRtn = UpdateData(tempData)
                 '送り状関連テーブルへの更新
-                blnRtn = UpdateT070WrkTblFwdDatForMerge(tempData)
+                blnRtn = blnRtn AndAlso UpdateT070WrkTblFwdDatForMerge(tempData)
             Else
                 '確認メッセージ「キャンセル」選択時
                 Return False
