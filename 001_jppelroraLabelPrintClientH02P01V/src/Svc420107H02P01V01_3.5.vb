@@ -191,12 +191,12 @@ Partial Public Class Svc420107H02P01V01_3
         End With
 
         With m_form.Ucl420107H02P01V01_Value_041
-            ' Recipient fields are cleared only when argFlg is 2, yuso_kosu exceeds 2 and tempData
+            ' Recipient fields are cleared only when argFlg is 2, yuso_kosu is 2 or more and tempData
             ' has a group code; this reads the yuso_kosu and tempData members, not this form's own
             ' controls. `And` does not short-circuit, so tempData.Head must be set even when
             ' argFlg is not 2.
             If argFlg = 2 _
-                And DBHelper.GetInt(yuso_kosu) > 2 _
+                And DBHelper.GetInt(yuso_kosu) >= 2 _
                 And tempData.Head.todoke_group_cd <> "" Then
                 T070DpcPlnTrxData.Head.todoke_kokyaku_zip = Nothing
                 T070DpcPlnTrxData.Head.todoke_kokyaku_adr1 = Nothing

@@ -203,10 +203,10 @@ Partial Public Class Svc420107H02P01V01_5 : Inherits ServiceBase
         '届け先
         With m_form.Ucl420107H02P01V01_Value_041
             ' The recipient block is blanked only when all three hold: argFlg is 2, the member
-            ' yuso_kosu is 3 or more, and tempData has a group code. The group code is read
+            ' yuso_kosu is 2 or more, and tempData has a group code. The group code is read
             ' from tempData, not from the value assigned to this record just above. Because
             ' "And" does not short-circuit, tempData.Head must exist on every call.
-            If Not (argFlg = 2 And GetInt(yuso_kosu) > 2 And Not tempData.Head.todoke_group_cd = "") Then
+            If Not (argFlg = 2 And GetInt(yuso_kosu) >= 2 And Not tempData.Head.todoke_group_cd = "") Then
                 ' Mask underscores and the hyphen are removed. "123-4567" becomes "1234567",
                 ' and a half-filled "12_-____" becomes "12".
                 T070DpcPlnTrxData.Head.todoke_kokyaku_zip = .txtTodoke_kokyaku_zip.Text.Replace("_", "").Replace("-", "")
