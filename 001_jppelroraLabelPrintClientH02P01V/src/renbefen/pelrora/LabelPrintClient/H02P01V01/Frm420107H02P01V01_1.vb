@@ -1125,11 +1125,11 @@ Namespace Global.jp.pelrora.LabelPrintClient.H02P01V01
 
                             End If
 
-                            ' Both bounds keep the current time of day, while a date parsed from
-                            ' eight digits carries midnight. With CONSTANT01 = 3, the day exactly
-                            ' three days back is already below the lower bound and is rejected.
-                            ' With CONSTANT02 = 10, the day ten days ahead is still accepted.
-                            If binMDTextBox < DateTime.Now.AddDays(-1 * start_date) Then
+                            ' The lower bound is today at midnight and the upper bound keeps the
+                            ' current time of day, while a date parsed from eight digits carries
+                            ' midnight. With CONSTANT01 = 3, the day exactly three days back is
+                            ' accepted. With CONSTANT02 = 10, the day ten days ahead is still accepted.
+                            If binMDTextBox < DateTime.Today.AddDays(-1 * start_date) Then
                                 MessageBox.Show(MessageManger.GetMessage(MLID.E0742019046, start_date.ToString, end_date.ToString), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                 Return False
                             End If
