@@ -52,7 +52,7 @@ Public Class ucl420107H02P01V01_Value_02_01
 
         '2.üRü“ü[üĶü˘éĆ·éĹĆÉĆé§¦åÄpÄ·émµ¬Ä˝ĚĚőü·üB
         m_hsControl = New Hashtable
-        m_hsControl("yubin_sbt") = New List(Of Control) From {rdoYubin_sbt1, rdoYubin_sbt2, rdoYubin_sbt3, rdoYubin_sbt5, rdoYubin_sbt6, rdoYubin_sbt7, rdoYubin_sbt8, PnlYubin_sbt}
+        m_hsControl("yubin_sbt") = New List(Of Control) From {rdoYubin_sbt1, rdoYubin_sbt2, rdoYubin_sbt3, rdoYubin_sbt5, rdoYubin_sbt6, rdoYubin_sbt7, rdoYubin_sbt8, rdoYubin_sbt9, PnlYubin_sbt}
         m_hsControl("print_no") = New List(Of Control) From {cmbPrint_no}
         m_hsControl("daibiki_sbt") = New List(Of Control) From {rdoDaibiki_sbt0, rdoDaibiki_sbt1, PnlDaibiki_sbt}
 
