@@ -651,6 +651,23 @@ Public Class MailScreenTests
         Assert.Equal("300", Field(form, "unchin_total_amt").Text)
     End Sub
 
+    <Fact>
+    Public Sub S4_FreightButton_WithADeliveryGroup_IsRefusedWithAWarning()
+        Dim form = Open(Screen("04"))
+        PickTemplate(form)
+        Dim group As Control = Field(form, "txtTodoke_group_cd")
+        group.Text = "G001"
+        Using dialogs As New ModalDialogs(DialogResult.OK)
+            Leave(form, group)
+        End Using
+        Field(form, "txtShohin_jyuryo_amn").Text = "100"
+
+        Dim seen = Click(Field(form, "btnRyokinKeisan"), DialogResult.OK)
+
+        Assert.Equal({"確認: お届け先グループコード入力時は運賃計算できません。"}, seen)
+        Assert.Equal("0", Field(form, "unchin_total_amt").Text)
+    End Sub
+
     <Theory>
     <InlineData("02")>
     <InlineData("04")>
@@ -930,6 +947,25 @@ Public Class MailScreenTests
         Using dialogs As New ModalDialogs(DialogResult.OK)
             Assert.False(Leave(form, delivery))
             Assert.Equal("エラー: " & Msg("E0742019205", "配達指定日", "発送予定日"), Assert.Single(dialogs.Seen))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub S4_ShipDate_YesterdayIsAccepted_TheDayBeforeIsRefusedWithE0742019046()
+        Dim form = Open(Screen("04"))
+        PickTemplate(form)
+        FillRecipient(form)
+        Dim shipDate As Control = Field(form, "txtHaisoyoteidd_ymd")            ' the seed allows 1 day back, 11 ahead
+
+        shipDate.Text = DateTime.Today.AddDays(-1).ToString("yyyy/MM/dd")
+        Using dialogs As New ModalDialogs(DialogResult.OK)
+            Assert.True(Leave(form, shipDate))
+            Assert.Empty(dialogs.Seen)
+        End Using
+        shipDate.Text = DateTime.Today.AddDays(-2).ToString("yyyy/MM/dd")
+        Using dialogs As New ModalDialogs(DialogResult.OK)
+            Assert.False(Leave(form, shipDate))
+            Assert.Equal("エラー: " & Msg("E0742019046", "1", "11"), Assert.Single(dialogs.Seen))
         End Using
     End Sub
 
