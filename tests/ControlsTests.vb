@@ -3,7 +3,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Controls
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Forms
 
 ''' <summary>
-''' The screens' base form and controls (issue 4): the input check run when the focus leaves a field, the group
+''' The screens' base form and controls: the input check run when the focus leaves a field, the group
 ''' check run before a register, the keys that move between fields, and the product grid bound to its table.
 ''' Needs a display (xvfb-run); no database.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 
 ''' <summary>
-'''     データ層（issue 3）: 起動時の初期化、会員区分辞書、SQL Server の構文の SQL、トランザクション。
+'''     データ層: 起動時の初期化、会員区分辞書、SQL Server の構文の SQL、トランザクション。
 '''     プロジェクトのデータベース（db/dbctl.sh）をクラスの最初に作り直して使う。
 ''' </summary>
 Public Class DataLayerTests

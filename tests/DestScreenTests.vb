@@ -4,8 +4,8 @@ Imports jp.pelrora.LabelPrintClient.H02P01V01
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 
 ''' <summary>
-''' The ship-destination screens S5 (Yu-Pack, Frm420107H02P01V01_5), S6 (mail, _6) and the R-PS linkage screen S7 (_7)
-''' (issues 12 and 13): what is theirs beyond the shared ServiceBase paths — the origin / destination member combos
+''' The ship-destination screens S5 (Yu-Pack, Frm420107H02P01V01_5), S6 (mail, _6) and the R-PS linkage screen S7 (_7):
+''' what is theirs beyond the shared ServiceBase paths — the origin / destination member combos
 ''' from T070MemberHndlngPlcLnkageDic and the saki_* ids they store, S6's input kind "6", S7's pickup panel and
 ''' branch-linkage display. Each screen is created as MainForm creates it, shown, and driven through its controls
 ''' (found by name) and buttons; the dialogs it opens are answered by ModalDialogs.
@@ -213,7 +213,7 @@ Public Class DestScreenTests
 
 #End Region
 
-#Region "B0 open, B1 template, B2 default template"
+#Region "open, template, default template"
 
     <Theory>
     <InlineData(5)>
@@ -285,7 +285,7 @@ Public Class DestScreenTests
 
 #End Region
 
-#Region "B3 register, B3' edit"
+#Region "register, edit"
 
     <Fact>
     Public Sub Register_Screen5_StoresTheDestinationIdsAndQueuesTheLabel()
@@ -384,7 +384,7 @@ Public Class DestScreenTests
 
 #End Region
 
-#Region "B4 continuous, B5 paging, B6 clear, B7 back"
+#Region "continuous, paging, clear, back"
 
     <Fact>
     Public Sub Continuous_Screen5_SavesAndKeepsTheTemplateForTheNext()
@@ -450,7 +450,7 @@ Public Class DestScreenTests
 
 #End Region
 
-#Region "B9 freight, B10 COD settings"
+#Region "freight, COD settings"
 
     <Fact>
     Public Sub Freight_Screen5_TheButtonShowsTheYuPackFreight()
@@ -507,7 +507,7 @@ Public Class DestScreenTests
 
 #End Region
 
-#Region "B11 customer, B12 products, B13 delivery group"
+#Region "customer, products, delivery group"
 
     <Fact>
     Public Sub CustomerLookup_Screen5_ListsTheDestinationMembersCustomers()
@@ -591,7 +591,7 @@ Public Class DestScreenTests
 
 #End Region
 
-#Region "B14 address helpers, B15 auto-fill, B16 arrival date"
+#Region "address helpers, auto-fill, arrival date"
 
     <Fact>
     Public Sub AddressHelpers_Screen6Requester_ZipToAddressAndBack()
@@ -713,7 +713,7 @@ Public Class DestScreenTests
 
 #End Region
 
-#Region "B17 option rules"
+#Region "option rules"
 
     <Fact>
     Public Sub OptionRules_Screen6_DamageAmountOnlyWithRegisteredMail()

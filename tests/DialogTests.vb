@@ -5,7 +5,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 
 ''' <summary>
-''' The dialogs the screens open (issue 9): a choice made in a dialog reaching its caller in the form the caller
+''' The dialogs the screens open: a choice made in a dialog reaching its caller in the form the caller
 ''' reads it, the rules each list follows, and the registration dialogs M11 / M08 writing the master.
 ''' Runs against the project's database, rebuilt from its schema and seed, under a display (xvfb-run):
 ''' each dialog is shown modally and answered through its own list and buttons once it is open.
@@ -113,7 +113,7 @@ Public Class DialogTests
 
 #End Region
 
-#Region "B11 customer lookup"
+#Region "customer lookup"
 
     <Fact>
     Public Sub SubCliMstForm_ChosenCustomerReachesTheCallerAsItsProductRow()
@@ -176,7 +176,7 @@ Public Class DialogTests
 
 #End Region
 
-#Region "B12 / B13 product, set product and delivery group"
+#Region "product, set product and delivery group"
 
     <Fact>
     Public Sub SubPdtMstForm_OpensOnTheTypedNameAndReturnsTheChosenProduct()
@@ -219,7 +219,7 @@ Public Class DialogTests
 
 #End Region
 
-#Region "B14 address helpers (hold-at-office search; address, history, notes and dates through the panels' buttons)"
+#Region "address helpers (hold-at-office search; address, history, notes and dates through the panels' buttons)"
 
     <Fact>
     Public Sub SubYubingyoForm_ASingleMatchIsTakenWithoutOpening()
@@ -319,7 +319,7 @@ Public Class DialogTests
 
 #End Region
 
-#Region "B12 / B15 registration dialogs"
+#Region "registration dialogs"
 
     <Fact>
     Public Sub M11_RegistersTheCustomerAndHandsBackItsRow()

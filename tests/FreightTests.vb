@@ -3,7 +3,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Connection
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 
 ''' <summary>
-''' 運賃計算（issue 8）：画面と一括再計算が呼ぶ UnchinCalculator を、db/seed/40_freight.sql の料金表で確かめる。
+''' 運賃計算：画面と一括再計算が呼ぶ UnchinCalculator を、db/seed/40_freight.sql の料金表で確かめる。
 ''' プロジェクトのデータベース（db/dbctl.sh start）で動かす。
 ''' </summary>
 <Collection("Database")>

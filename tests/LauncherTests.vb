@@ -6,8 +6,8 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 
 ''' <summary>
-''' The launcher (MainForm), issue 11: started from the command line (A1), by its callers blank (A2) and pre-filled
-''' (A3), and the chain of screens (A4). Each test runs the launcher as the program joins it: shown, its Load opens the
+''' The launcher (MainForm): started from the command line, by its callers blank and pre-filled,
+''' and the chain of screens. Each test runs the launcher as the program joins it: shown, its Load opens the
 ''' entry screens one after another as modal dialogs; a dialog answerer looks at each screen opened, may drive it, and
 ''' then leaves it with 戻る.
 ''' </summary>
@@ -64,7 +64,7 @@ Public Class LauncherTests
 
 #End Region
 
-    ''' <summary>A1: the program started as start.sh starts it ("1,07") opens screen 7 through MainForm, for the member and user MainForm sets.</summary>
+    ''' <summary>The program started as start.sh starts it ("1,07") opens screen 7 through MainForm, for the member and user MainForm sets.</summary>
     <Fact>
     Public Sub CommandLine_OpensTheScreenOfTheType()
         ' the program's trace switch (a file "trace" in its working folder) makes it log each print-type query with its call stack
@@ -114,7 +114,7 @@ Public Class LauncherTests
         End Using
     End Function
 
-    ''' <summary>A2 and Back: New MainForm(mode, type) opens that screen blank in that mode ("5" is type 05); 戻る ends the launcher.</summary>
+    ''' <summary>New MainForm(mode, type) opens that screen blank in that mode ("5" is type 05); 戻る ends the launcher.</summary>
     <Fact>
     Public Sub Caller_OpensABlankScreen_BackEndsTheLauncher()
         Dim launcher As New MainForm(1, "5")
@@ -132,7 +132,7 @@ Public Class LauncherTests
         Assert.True(launcher.IsDisposed)
     End Sub
 
-    ''' <summary>A3 DataType 1: a product fills the screen's product; a set product turns type 01 into 03 and fills the set code.</summary>
+    ''' <summary>DataType 1: a product fills the screen's product; a set product turns type 01 into 03 and fills the set code.</summary>
     <Theory>
     <InlineData("S001", "01", GetType(Frm420107H02P01V01_1), "txtShohin_nm", "テスト商品Ａ")>
     <InlineData("SET01", "01", GetType(Frm420107H02P01V01_3), "txtSetshohin_cd", "SET01")>
@@ -144,7 +144,7 @@ Public Class LauncherTests
         Assert.Equal(shown, value)
     End Sub
 
-    ''' <summary>A3 DataType 2: a customer flagged as requester and recipient fills both, and its notes.</summary>
+    ''' <summary>DataType 2: a customer flagged as requester and recipient fills both, and its notes.</summary>
     <Fact>
     Public Sub Caller_OpensAScreenWithACustomer()
         Dim recipient As String = Nothing, requester As String = Nothing, note As String = Nothing
@@ -161,7 +161,7 @@ Public Class LauncherTests
         Assert.Equal("書類在中", note)
     End Sub
 
-    ''' <summary>A3 DataType 3: a delivery group turns type 02 into 04 and fills the group code.</summary>
+    ''' <summary>DataType 3: a delivery group turns type 02 into 04 and fills the group code.</summary>
     <Fact>
     Public Sub Caller_OpensAScreenWithADeliveryGroup()
         Dim group As String = Nothing
@@ -171,7 +171,7 @@ Public Class LauncherTests
         Assert.Equal("G001", group)
     End Sub
 
-    ''' <summary>A3 DataType 4: notes fill kiji1, kiji2 and then the free notes; type 01 turns into 03 only with more than two.</summary>
+    ''' <summary>DataType 4: notes fill kiji1, kiji2 and then the free notes; type 01 turns into 03 only with more than two.</summary>
     <Theory>
     <InlineData(2, GetType(Frm420107H02P01V01_1))>
     <InlineData(3, GetType(Frm420107H02P01V01_3))>
@@ -187,7 +187,7 @@ Public Class LauncherTests
         Assert.Equal(String.Join(",", {"記事１", "記事２", "備考１"}.Take(count)), notes)
     End Sub
 
-    ''' <summary>A4: モード切替え on screen 1 opens screen 3 with what was entered.</summary>
+    ''' <summary>モード切替え on screen 1 opens screen 3 with what was entered.</summary>
     <Fact>
     Public Sub ModeChange_OpensTheOtherScreenWithTheEnteredData()
         Assert.True(New ServiceBase().SetDefaultData("01", "1", "ゆうパック（簡易）標準"))     ' screen 1 opens on its template (group 2)
@@ -207,7 +207,7 @@ Public Class LauncherTests
         Assert.Equal("切替　太郎", recipient)
     End Sub
 
-    ''' <summary>A4: paging onto a record of another input type opens that type's screen on the record.</summary>
+    ''' <summary>Paging onto a record of another input type opens that type's screen on the record.</summary>
     <Fact>
     Public Sub Paging_OntoARecordOfAnotherType_OpensItsScreen()
         ' the seed's shipments 2 (input type 1, 梅田　一郎) and 3 (input type 3, 札幌商会) in this machine's paging queue

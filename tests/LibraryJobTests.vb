@@ -7,7 +7,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 
 ''' <summary>
-''' The library's jobs for callers beyond this program (issue 14): ZIP files, QR values, the COD rules,
+''' The library's jobs for callers beyond this program: ZIP files, QR values, the COD rules,
 ''' import settings, custom layouts and the dictionary reads, on the seed database (db/seed).
 ''' Changes to the data are made inside a transaction on the shared connection and rolled back.
 ''' </summary>

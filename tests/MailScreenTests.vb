@@ -8,7 +8,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 
 ''' <summary>
 ''' The mail entry screens S2 ([easy] mail, Frm420107H02P01V01_2) and S4 (mail, Frm420107H02P01V01_4) as MainForm
-''' opens them (issues 12 and 13): open, template, register, edit, continue, page, clear, back, mode change, and the
+''' opens them: open, template, register, edit, continue, page, clear, back, mode change, and the
 ''' mail-only parts (mail rules, mail freight, delivery group, out-of-standard ゆうメール notice).
 ''' Each test starts from the project's seed (db/dbctl.sh reset), shows the screen and drives it like a user:
 ''' control values, button clicks, and the field check the screen runs when a field is left (CheckItem).
@@ -192,7 +192,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B0 open, B1 template, B2 default template"
+#Region "open, template, default template"
 
     <Theory>
     <InlineData("02", "郵便（簡易）標準")>
@@ -242,7 +242,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B3 register"
+#Region "register"
 
     <Theory>
     <InlineData("02")>
@@ -334,7 +334,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "mail rules and field checks (B3)"
+#Region "mail rules and field checks"
 
     <Fact>
     Public Sub S2_Register_WindowYuMail_IsRefusedWithE0742019109()
@@ -448,7 +448,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B3' edit, B4 continuous, B5 paging, B6 clear, B7 back"
+#Region "edit, continuous, paging, clear, back"
 
     ''' <summary>Registers shipments to the given names with "連続登録" (the screen stays open for the next one).</summary>
     Private Function RegisterContinuously(ByVal type As String, ByVal ParamArray names As String()) As Form
@@ -587,7 +587,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B8 mode change"
+#Region "mode change"
 
     <Fact>
     Public Sub S2_ModeChange_OpensS4WithTheEntry_AndS4ModeChangeOpensS2()
@@ -619,7 +619,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B9 freight, B10 COD settings"
+#Region "freight, COD settings"
 
     <Fact>
     Public Sub S2_FreightButton_PricesYuMailByItsWeight()
@@ -694,7 +694,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B11 customer, B12 product and set product, B13 delivery group"
+#Region "customer, product and set product, delivery group"
 
     ''' <summary>Clicks the button and answers the dialog of type TForm it opens by choosing the list row holding value.</summary>
     Private Shared Sub ChooseIn(Of TForm As Form)(ByVal button As Control, ByVal column As String, ByVal value As String)
@@ -786,7 +786,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B14 address helpers"
+#Region "address helpers"
 
     <Fact>
     Public Sub S2_ZipToAddressAndAddressToZip_FillEachOther()
@@ -844,7 +844,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B15 auto-fill on leaving a field"
+#Region "auto-fill on leaving a field"
 
     <Fact>
     Public Sub S4_LeavingTheZip_FillsTheAddress_AnUnknownZipShowsE0742019216()
@@ -923,7 +923,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B16 arrival-date estimate"
+#Region "arrival-date estimate"
 
     <Fact>
     Public Sub S2_Recipient_ShowsTheEstimatedArrivalDate()
@@ -971,7 +971,7 @@ Public Class MailScreenTests
 
 #End Region
 
-#Region "B17 option rules"
+#Region "option rules"
 
     <Fact>
     Public Sub S2_RegisteredMailOptions_SetTheDamageAmountField()

@@ -5,7 +5,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 
 ''' <summary>
-''' マスタ・辞書のエンティティ（issue 6 のマスタ側）：画面が頼る検索を、シードのデータ（db/seed/30_master.sql）で確かめる。
+''' マスタ・辞書のエンティティ：画面が頼る検索を、シードのデータ（db/seed/30_master.sql）で確かめる。
 ''' </summary>
 Public Class MasterEntityTests
     Implements IClassFixture(Of MasterEntityTests.Database)

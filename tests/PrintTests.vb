@@ -8,7 +8,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 
 ''' <summary>
-''' Printing labels after a register and the center linkage (issue 10): the records to print, the print-number rule
+''' Printing labels after a register and the center linkage: the records to print, the print-number rule
 ''' of BaseEntryForm.AutoPrint (only exactly one distinct print number prints, one label page per record), and the
 ''' center calls against the center stand-in (stubs/CenterServer, run here in-process on its own port).
 ''' Runs against the project's database (db/dbctl.sh start) and its seed, under a display (xvfb-run).

@@ -5,7 +5,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Connection
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 
 ''' <summary>
-''' Shipment records, their templates, numbering and the record lock (issue 6, transaction half).
+''' Shipment records, their templates, numbering and the record lock.
 ''' Runs against the project's database (db/dbctl.sh start) with the seed member, PC, group and user.
 ''' </summary>
 <Collection("Database")>

@@ -12,7 +12,7 @@ Public Class ProcessStateCollection
 End Class
 
 ''' <summary>
-''' The library's utilities (issue 5): messages, byte lengths, tax, input checks, the phone book and WMI.
+''' The library's utilities: messages, byte lengths, tax, input checks, the phone book and WMI.
 ''' </summary>
 Public Class UtilityTests
 

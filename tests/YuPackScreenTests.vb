@@ -7,8 +7,8 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Configuration
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 
 ''' <summary>
-''' The Yu-Pack entry screens S1 ([easy] Yu-Pack, Frm420107H02P01V01_1) and S3 (Yu-Pack, Frm420107H02P01V01_3), issues 12
-''' and 13: each job driven through the screen as MainForm opens it (New Frm(mode, page, data), shown, then typed into,
+''' The Yu-Pack entry screens S1 ([easy] Yu-Pack, Frm420107H02P01V01_1) and S3 (Yu-Pack, Frm420107H02P01V01_3):
+''' each job driven through the screen as MainForm opens it (New Frm(mode, page, data), shown, then typed into,
 ''' left and clicked like a user), its dialogs answered through ModalDialogs, and checked on the database rows, the
 ''' fields and the messages. Runs against the project's database, rebuilt from its schema and seed for each test.
 ''' </summary>
@@ -202,12 +202,12 @@ Public Class YuPackScreenTests
 
 #End Region
 
-#Region "B0 open, B1 template, B2 default template"
+#Region "open, template, default template"
 
     <Theory>
     <InlineData("01", "[かんたんモード]発送予定データ編集（ゆうパック）", "ゆうパック（簡易）標準")>
     <InlineData("03", "発送予定データ編集（ゆうパック）", "ゆうパック標準")>
-    Public Sub B0_Open_ShowsTheScreensTemplatesWithOnlyTheTemplateChoiceOpen(ByVal screen As String, ByVal title As String, ByVal template As String)
+    Public Sub Open_ShowsTheScreensTemplatesWithOnlyTheTemplateChoiceOpen(ByVal screen As String, ByVal title As String, ByVal template As String)
         Dim form As Form = Open(screen)
 
         Assert.Equal(title, form.Text)
@@ -222,7 +222,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B1_LeavingTheTemplate_AppliesItAndOpensTheEntryFields(ByVal screen As String)
+    Public Sub LeavingTheTemplate_AppliesItAndOpensTheEntryFields(ByVal screen As String)
         Dim form As Form = Open(screen)
 
         ApplyTemplate(form)
@@ -237,7 +237,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B2_SetDefaultTemplate_OpensTheNextScreenOnIt_AndClearingRemovesIt(ByVal screen As String)
+    Public Sub SetDefaultTemplate_OpensTheNextScreenOnIt_AndClearingRemovesIt(ByVal screen As String)
         Dim form As Form = Open(screen)
         Click(form, "BtnTplSet")
         Assert.Contains("デフォルトテンプレートとして設定しました", Assert.Single(Seen()))
@@ -258,10 +258,10 @@ Public Class YuPackScreenTests
 
 #End Region
 
-#Region "B3 register"
+#Region "register"
 
     <Fact>
-    Public Sub B3_S1_Register_SavesTheShipmentWithItsProduct_AndPrintsItsLabel()
+    Public Sub S1_Register_SavesTheShipmentWithItsProduct_AndPrintsItsLabel()
         Dim form As Form = Open("01")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -290,7 +290,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B3_S1_TheNextShipmentAfterTheReset_KeepsThePrintTypeAndPrintsItsLabel()
+    Public Sub S1_TheNextShipmentAfterTheReset_KeepsThePrintTypeAndPrintsItsLabel()
         Dim form As Form = Open("01")
         For Each recipient As String In {"C0002", "C0003"}
             ApplyTemplate(form)
@@ -307,7 +307,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B3_S3_RegisterTwoParcels_SavesOneRecordPerParcel_QueuesThemForPaging_AndPrintsBothLabels()
+    Public Sub S3_RegisterTwoParcels_SavesOneRecordPerParcel_QueuesThemForPaging_AndPrintsBothLabels()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -335,7 +335,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B3_S3_RegisterForADeliveryGroup_SavesOneRecordPerMember()
+    Public Sub S3_RegisterForADeliveryGroup_SavesOneRecordPerMember()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -354,7 +354,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B3_AutoPrintOff_ShowsTheCompletionMessageInsteadOfPrinting()
+    Public Sub AutoPrintOff_ShowsTheCompletionMessageInsteadOfPrinting()
         Execute("UPDATE T070SysControl SET field1 = '0'")
         Dim form As Form = Open("01")
         ApplyTemplate(form)
@@ -371,7 +371,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B3_FieldCheck_EmptyRecipientName_IsRefusedWithItsMessage()
+    Public Sub FieldCheck_EmptyRecipientName_IsRefusedWithItsMessage()
         Dim form As Form = Open("01")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -384,7 +384,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B3_ZipNotMatchingTheAddress_IsRefused()
+    Public Sub ZipNotMatchingTheAddress_IsRefused()
         Dim form As Form = Open("01")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -398,10 +398,10 @@ Public Class YuPackScreenTests
 
 #End Region
 
-#Region "B3' edit, B4 continuous, B5 paging, B6 clear"
+#Region "edit, continuous, paging, clear"
 
     <Fact>
-    Public Sub B3Edit_S1_EditMode_LoadsTheQueuedRecord_AndUpdatesItUnderItsLock()
+    Public Sub S1_EditMode_LoadsTheQueuedRecord_AndUpdatesItUnderItsLock()
         Dim kanri_no As String = RegisterOnS1("郵便　太郎")
         QueueForPaging(kanri_no)
 
@@ -419,7 +419,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B3Edit_S3_EditingAParcel_UpdatesItsSiblings_AndAChangedCountReplacesThem()
+    Public Sub S3_EditingAParcel_UpdatesItsSiblings_AndAChangedCountReplacesThem()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -452,7 +452,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B3Edit_RecordLockedOnAnotherMachine_IsNotUpdated()
+    Public Sub Edit_RecordLockedOnAnotherMachine_IsNotUpdated()
         Dim kanri_no As String = RegisterOnS1("郵便　太郎")
         QueueForPaging(kanri_no)
         Execute("INSERT INTO T070XclCtl (pg_id, key1, key2, entry_type, lock_kbn, machine_id, com_member_id, com_pc_id, login_group_id, login_user_id, lock_ymd)" &
@@ -469,7 +469,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B4_S1_ContinuousRegister_SavesAndClearsTheEntryForTheNextShipment()
+    Public Sub S1_ContinuousRegister_SavesAndClearsTheEntryForTheNextShipment()
         Dim form As Form = Open("01")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -483,7 +483,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B4_S3_ContinuousRegisterOfParcels_SavesThemAndMovesOnToTheSecondParcel()
+    Public Sub S3_ContinuousRegisterOfParcels_SavesThemAndMovesOnToTheSecondParcel()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -499,7 +499,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B5_S3_NextAndPrevious_PageThroughTheQueuedParcels_AndAnS1RecordHandsOver()
+    Public Sub S3_NextAndPrevious_PageThroughTheQueuedParcels_AndAnS1RecordHandsOver()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -527,7 +527,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B5_S1_NextAndPrevious_PageThroughTheQueue_AndAnS3RecordHandsOver()
+    Public Sub S1_NextAndPrevious_PageThroughTheQueue_AndAnS3RecordHandsOver()
         Dim first As String = RegisterOnS1("一番　太郎")
         Dim second As String = RegisterOnS1("二番　花子")
         Dim form3 As Form = Open("03")
@@ -566,7 +566,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B6_Clear_EmptiesTheEntryAndReturnsToTheTemplateChoice(ByVal screen As String)
+    Public Sub Clear_EmptiesTheEntryAndReturnsToTheTemplateChoice(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
         TypeShipment(form)
@@ -582,7 +582,7 @@ Public Class YuPackScreenTests
 
 #End Region
 
-#Region "B7 back, B8 mode change (through the launcher)"
+#Region "back, mode change (through the launcher)"
 
     ''' <summary>
     ''' Runs the launcher as the program's callers do (New MainForm(mode, type)); each screen it opens is handed to act in
@@ -615,7 +615,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B7_Back_ClosesTheScreenAndEndsTheLauncher(ByVal screen As String)
+    Public Sub Back_ClosesTheScreenAndEndsTheLauncher(ByVal screen As String)
         Dim screens As List(Of Form) = Launch(screen, Sub(n, s) Click(s, "btnCancel"))
 
         Dim only As Form = Assert.Single(screens)
@@ -624,7 +624,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B8_ModeChange_S1HandsItsEntryToS3_AndS3ReturnsToS1()
+    Public Sub ModeChange_S1HandsItsEntryToS3_AndS3ReturnsToS1()
         ' the mode change writes the program's settings file: keep it as it was
         Dim settingsFile As String = Path.Combine(New ApplicationServices.ApplicationBase().Info.DirectoryPath, "Configuration", "Settings.XML")
         Dim settings As String = File.ReadAllText(settingsFile)
@@ -660,12 +660,12 @@ Public Class YuPackScreenTests
 
 #End Region
 
-#Region "B9 freight, B10 COD settings"
+#Region "freight, COD settings"
 
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B9_Freight_IsComputedFromTheSizeAndTheRecipientAddress(ByVal screen As String)
+    Public Sub Freight_IsComputedFromTheSizeAndTheRecipientAddress(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
         TypeShipment(form)
@@ -688,7 +688,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B9_S3_FreightWithADeliveryGroup_IsRefusedWithAWarning()
+    Public Sub S3_FreightWithADeliveryGroup_IsRefusedWithAWarning()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -705,7 +705,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B10_CodSettings_ShowsTheMembersCodContract(ByVal screen As String)
+    Public Sub CodSettings_ShowsTheMembersCodContract(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
         Check(form, "rdoDaibiki_sbt")                ' the button opens with cash on delivery
@@ -733,7 +733,7 @@ Public Class YuPackScreenTests
 
 #End Region
 
-#Region "B11 customer, B12 product / set product / grid, B13 delivery group"
+#Region "customer, product / set product / grid, delivery group"
 
     ''' <summary>Answers the dialog of type TForm by choosing the row of its list whose column holds value.</summary>
     Private Sub ChooseInDialog(Of TForm As Form)(ByVal column As String, ByVal value As String)
@@ -749,7 +749,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B11_CustomerLookup_FillsTheRecipientAndTheRequester(ByVal screen As String)
+    Public Sub CustomerLookup_FillsTheRecipientAndTheRequester(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
 
@@ -768,7 +768,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B12_S1_ProductLookup_FillsTheProductAndItIsRegistered()
+    Public Sub S1_ProductLookup_FillsTheProductAndItIsRegistered()
         Dim form As Form = Open("01")
         ApplyTemplate(form)
         TypeShipment(form)
@@ -806,7 +806,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B12_S3_SetProduct_FillsTheGridWithTheSetsProducts()
+    Public Sub S3_SetProduct_FillsTheGridWithTheSetsProducts()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
 
@@ -818,7 +818,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B12_S3_ProductGrid_AddACode_PickWithTheCellButton_DeleteTickedRows()
+    Public Sub S3_ProductGrid_AddACode_PickWithTheCellButton_DeleteTickedRows()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
 
@@ -845,7 +845,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B12_S3_UnknownProductCode_OffersTheProductRegistration()
+    Public Sub S3_UnknownProductCode_OffersTheProductRegistration()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         Dim offered As New List(Of String)
@@ -868,7 +868,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B12_S3_DuplicateProductCode_IsRefused()
+    Public Sub S3_DuplicateProductCode_IsRefused()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         TypeCode(form, "S001")
@@ -880,7 +880,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B13_S3_DeliveryGroup_ClosesTheRecipientAndWarnsThatFreightCannotBeComputed()
+    Public Sub S3_DeliveryGroup_ClosesTheRecipientAndWarnsThatFreightCannotBeComputed()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
 
@@ -895,10 +895,10 @@ Public Class YuPackScreenTests
 
 #End Region
 
-#Region "B14 address helpers, B15 auto-fill, B16 arrival date"
+#Region "address helpers, auto-fill, arrival date"
 
     <Fact>
-    Public Sub B14_ZipToAddressAndAddressToZip()
+    Public Sub ZipToAddressAndAddressToZip()
         Dim form As Form = Open("01")
         ApplyTemplate(form)
 
@@ -920,7 +920,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B14_AddressChoiceHistoryNotesHoldAtPostOfficeAndDates()
+    Public Sub AddressChoiceHistoryNotesHoldAtPostOfficeAndDates()
         Dim form As Form = Open("01")
         ApplyTemplate(form)
 
@@ -959,7 +959,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B15_LeavingTheZip_FillsTheAddress_AndTheArrivalEstimate(ByVal screen As String)
+    Public Sub LeavingTheZip_FillsTheAddress_AndTheArrivalEstimate(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
 
@@ -967,14 +967,14 @@ Public Class YuPackScreenTests
         Leave(form, "txtTodoke_kokyaku_zip")
 
         Assert.Equal("大阪府大阪市北区梅田", Text(form, "txtTodoke_kokyaku_adr1") & Text(form, "txtTodoke_kokyaku_adr2") & Text(form, "txtTodoke_kokyaku_adr3"))
-        ' B16: from Tokyo to Osaka, one day, in the afternoon
+        ' from Tokyo to Osaka, one day, in the afternoon
         Assert.Equal(Date.Today.AddDays(1).ToString("yyyy/MM/dd") & " 午後", Text(form, "LabelEx2"))
     End Sub
 
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B15_LeavingThePhone_FillsTheCustomerWithThatNumber_OrTheTelephoneBooksEntry(ByVal screen As String)
+    Public Sub LeavingThePhone_FillsTheCustomerWithThatNumber_OrTheTelephoneBooksEntry(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
 
@@ -994,7 +994,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B15_UnknownKeyCode_OffersTheCustomerRegistration(ByVal screen As String)
+    Public Sub UnknownKeyCode_OffersTheCustomerRegistration(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
         TypeShipment(form)
@@ -1021,7 +1021,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B16_DeliveryDateBeforeTheShipDate_IsRefused(ByVal screen As String)
+    Public Sub DeliveryDateBeforeTheShipDate_IsRefused(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
         TypeShipment(form)
@@ -1037,12 +1037,12 @@ Public Class YuPackScreenTests
 
 #End Region
 
-#Region "B17 option rules, COD checks"
+#Region "option rules, COD checks"
 
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B17_CashOnDelivery_OpensTheCodAmountsAndOffersTheCodLabel(ByVal screen As String)
+    Public Sub CashOnDelivery_OpensTheCodAmountsAndOffersTheCodLabel(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
         Assert.False(Find(Of Control)(form, "txtDaibiki_shinadai_kingaku").Enabled)
@@ -1062,7 +1062,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("01")>
     <InlineData("03")>
-    Public Sub B17_Chilled_NarrowsTheSizes(ByVal screen As String)
+    Public Sub Chilled_NarrowsTheSizes(ByVal screen As String)
         Dim form As Form = Open(screen)
         ApplyTemplate(form)
         Assert.Equal(7, Sizes(form))
@@ -1074,7 +1074,7 @@ Public Class YuPackScreenTests
     End Sub
 
     <Fact>
-    Public Sub B17_S3_Airport_ClearsTheDeliveryGroupAndTheCounterFillsTheRecipient()
+    Public Sub S3_Airport_ClearsTheDeliveryGroupAndTheCounterFillsTheRecipient()
         Dim form As Form = Open("03")
         ApplyTemplate(form)
         Type(form, "txtTodoke_group_cd", "G001")
@@ -1097,7 +1097,7 @@ Public Class YuPackScreenTests
     <Theory>
     <InlineData("0", "E0742019207")>
     <InlineData("300001", "E0742019054")>
-    Public Sub B17_CodAmount_ZeroAndAboveTheLimit_AreRefused(ByVal amount As String, ByVal messageId As String)
+    Public Sub CodAmount_ZeroAndAboveTheLimit_AreRefused(ByVal amount As String, ByVal messageId As String)
         Dim form As Form = Open("01")
         ApplyTemplate(form)
         Check(form, "rdoDaibiki_sbt")
