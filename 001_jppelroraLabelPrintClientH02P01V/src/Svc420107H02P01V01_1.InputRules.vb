@@ -4,9 +4,9 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Entity
 Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 
 ''' <summary>
-''' Screen 1's input-rule members that the form (Frm_1.3, Frm_1.5) and this class's other pieces
+''' Screen 1's input-rule members that the form (Frm420107H02P01V01_1.InitializeForm, .DeliveryDate) and this class's other pieces
 ''' (SetPageData, SetFormData, ClearContinuousView) call. They follow screen 3's members of the
-''' same names (Svc420107H02P01V01_3.6/3.7/3.10), on screen 1's panels: kind and security on
+''' same names (Svc420107H02P01V01_3.InputRules/.SecurityCheck/.PrintNoAndSave), on screen 1's panels: kind and security on
 ''' Value_021, product and legal kind on Value_071. Screen 1 has no count, collection-summary,
 ''' airport or leisure fields, so the rules for those are not here.
 ''' </summary>

@@ -8,7 +8,7 @@ Imports jp.pelrora.LabelPrintClient.Z01I01V01.Utility
 ''' Screen 3's print-number control (SetPrintNoCheck(argFlg)), delivery-group control and the
 ''' register/update entry points, called by the other pieces of this class (SetPrintNoCheck(),
 ''' SetPageData) and by the form's pieces. They follow screen 5's members of the same names
-''' (Svc420107H02P01V01_5.7.vb); screen 5 is screen 3 with the member panels added.
+''' (Svc420107H02P01V01_5.PrintNoAndSave.vb); screen 5 is screen 3 with the member panels added.
 ''' </summary>
 Partial Public Class Svc420107H02P01V01_3
     Inherits ServiceBase
