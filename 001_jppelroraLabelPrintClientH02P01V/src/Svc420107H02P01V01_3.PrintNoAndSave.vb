@@ -21,7 +21,6 @@ Partial Public Class Svc420107H02P01V01_3
         ' The trimmed selected value decides the print mode. The combo's enabled state is read
         ' once here and used later for the airport group.
         Dim print_no As String = DBHelper.GetString(m_form.Ucl420107H02P01V01_Value_02_021.cmbPrint_no.SelectedValue).Trim
-        Dim print_no_text As String = DBHelper.GetString(m_form.Ucl420107H02P01V01_Value_02_021.cmbPrint_no.Text)
         Dim print_no_enabled As Boolean = m_form.Ucl420107H02P01V01_Value_02_021.cmbPrint_no.Enabled
         Dim fncCommon As New Fnc420107H02P01V01_3(m_form)
         ' This stays False unless the print option is found in m_YuMailMatomePrintNo.
@@ -483,8 +482,7 @@ Partial Public Class Svc420107H02P01V01_3
         ' example, a count of 3 is stored as "3".
         yuso_kosu = DBHelper.GetInt(tempData.Head.yuso_kosu).ToString
         If yuso_kosu = "0" Then yuso_kosu = ""
-        ' compareRow is refreshed in mode 2 after the save. The JIS getters below read from that
-        ' row.
+        ' compareRow is refreshed in mode 2 after the save.
         GetData(compareRow, 2)
 
         Return blnRtn

@@ -299,7 +299,7 @@ Namespace Global.jp.pelrora.LabelPrintClient.M11P01V01
         ''' </summary>
         Private Sub Frm420107M11P01V01_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
             cmbKeisho_kbn.SelectedValue = m_Keisho_kbn
-            If m_SearchMode <> CInt(CenterInterface.enumSearchMode.AutoPostal) Then
+            If m_SearchMode <> CenterInterface.enumSearchMode.AutoPostal Then
                 Return
             End If
             If txtKokyaku_zip.Text.Replace("-", "").Trim <> String.Empty OrElse txtKokyaku_adr1.Text.Trim = String.Empty Then
