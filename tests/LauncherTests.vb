@@ -101,6 +101,25 @@ Public Class LauncherTests
         Assert.DoesNotContain("Exception", output.ToString())
     End Sub
 
+    ''' <summary>Started with no argument, the program names no screen: it opens none and ends.</summary>
+    <Fact>
+    Public Sub CommandLine_WithoutAnArgument_EndsWithNoScreen()
+        Dim output As New StringBuilder
+        Dim info As New ProcessStartInfo("mono", """" & GetType(MainForm).Assembly.Location & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Using app As Process = Process.Start(info)
+            AddHandler app.OutputDataReceived, Sub(s, e) Note(output, e.Data)
+            AddHandler app.ErrorDataReceived, Sub(s, e) Note(output, e.Data)
+            app.BeginOutputReadLine()
+            app.BeginErrorReadLine()
+            Dim ended As Boolean = app.WaitForExit(90000)
+            If Not ended Then app.Kill()
+            app.WaitForExit()
+            Assert.True(ended, "the program is still running")
+        End Using
+        Assert.DoesNotContain("Exception", output.ToString())
+    End Sub
+
     Private Shared Sub Note(ByVal output As StringBuilder, ByVal line As String)
         SyncLock output
             output.AppendLine(line)

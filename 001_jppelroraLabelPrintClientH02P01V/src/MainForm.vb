@@ -53,7 +53,7 @@ Public Class MainForm
         ProcessMode = args(0)
         ' args(0) is converted to Integer on the assignment above, and a non-numeric value
         ' throws there.
-        Sbt = args(1)
+        If args.Length > 1 Then Sbt = args(1)
         Type = "0"
         Z01I01V01.Configuration.SystemContext.CommonPdt = 1
         '### 20111025 Ver1.0.3 修正 END ###
@@ -167,7 +167,7 @@ Public Class MainForm
 
     ''' <summary>
     ''' Each OK opens the next screen from inside this call, so the chain returns only after a
-    ''' screen ends with something other than OK. The launcher then closes.
+    ''' screen ends with something other than OK, or the type names no screen. The launcher then closes.
     ''' </summary>
     Private Sub ShowForm(ByVal argSbt As String, ByVal argNowPage As Integer, ByVal argData As Z01I01V01.Entity.T070DpcPlnTrxHer.T070DpcPlnTrxData)
         Dim frm As Z01I01V01.Forms.BaseSubForm = Nothing
@@ -190,7 +190,7 @@ Public Class MainForm
                 frm = New Frm420107H02P01V01_7(Me.ProcessMode, argNowPage, argData)
         End Select
 
-        If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        If frm IsNot Nothing AndAlso frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
             '呼び出し元からデータが渡されている場合は一覧画面を呼び出す
             If frm.RetVal.ContainsKey("tmpData") Then
                 '一覧画面呼び出し
