@@ -536,11 +536,16 @@ Public Class YuPackScreenTests
         Click(form3, "btnSubmit")
         form3.Close()
         QueueForPaging(first, second, DBHelper.GetString(Shipments().Rows(2)("kanri_no")))
+        ' a stored 着払 with a delivery spot, which the screen clears on load, is no edit of the user's
+        Execute("UPDATE T070DpcPlnTrxHer_1 SET motochaku_sbt = '1' WHERE kanri_no = :p0", first)
+        Execute("UPDATE T070DpcPlnTrxHer_3 SET cvs_hanbetsu_cd = '6', cvs_gyosya_cd = '01' WHERE kanri_no = :p0", first)
 
         Dim edit As Form = Open("01", 2)
         Assert.Equal("1/3", Text(edit, "lblNowPage"))
         Assert.False(Find(Of Control)(edit, "btnPrevious").Enabled)
+        Seen()
         Click(edit, "btnNext")
+        Assert.DoesNotContain("情報: " & Z01I01V01.Utility.MessageManger.GetMessage("I0742010007"), Seen())
         Assert.Equal("2/3", Text(edit, "lblNowPage"))
         Assert.Equal("二番　花子", Text(edit, "txtTodoke_kokyaku1_nm"))
         Click(edit, "btnPrevious")

@@ -329,11 +329,11 @@ Partial Public Class Svc420107H02P01V01_1
         ''コントロールのenabaleの解除
         ''個数入力機能追加対応_複数送り状対応_一括設定対応 ADD END
 
-        GetData(compareRow, 2)
-
-        ' This runs after compareRow is captured, so any value it changes counts as an edit on
-        ' the next page switch.
+        ' This runs before compareRow is captured, so a value it changes is not taken for an
+        ' edit on the next page switch.
         ShiteibasyoCheck()
+
+        GetData(compareRow, 2)
 
         Return True
 

@@ -191,15 +191,14 @@ Public Class Svc420107H02P01V01_2
             m_form.BtnTplSet.Enabled = True
         End If
 
-        ' The baseline must be taken after the form is filled and after MotochakuCheck,
-        ' YubinCheck, SetMailEnable and SetPrintNoCheck have run, because those checks rewrite
-        ' radio, combo and text values. A baseline taken earlier would differ from the form
-        ' and trigger the prompt on every page move. ShiteibasyoCheck runs after this
-        ' snapshot.
-        GetData(Me.compareRow, 2)
-
         '指定場所選択時のチェック処理
         ShiteibasyoCheck()
+
+        ' The baseline must be taken after the form is filled and after MotochakuCheck,
+        ' YubinCheck, SetMailEnable, SetPrintNoCheck and ShiteibasyoCheck have run, because
+        ' those checks rewrite radio, combo and text values. A baseline taken earlier would
+        ' differ from the form and trigger the prompt on every page move.
+        GetData(Me.compareRow, 2)
 
         Return True
     End Function

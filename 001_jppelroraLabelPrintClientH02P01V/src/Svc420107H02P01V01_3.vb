@@ -211,11 +211,11 @@ Partial Public Class Svc420107H02P01V01_3
         '20161122 No.074の対応
         '2017/02/06 No．211の対応
         SetConveniEnabled()
+        ShiteibasyoCheck()
         ' The comparison snapshot is taken only after every field and control state has been set,
         ' so the next "next page" check flags only edits the user makes after this load. Keep it
         ' near the end.
         GetData(compareRow, 2)
-        ShiteibasyoCheck()
         Return True
 
     End Function

@@ -246,11 +246,11 @@ Public Class Svc420107H02P01V01_4
             m_form.BtnTplSet.Enabled = True
         End If
 
+        '指定場所に対する制御
+        Me.ShiteibasyoCheck()
         '==========================================================TODOKEA2-192 Add.Start
         GetData(compareRow, 2)
         '==========================================================TODOKEA2-192 Add.End
-        '指定場所に対する制御
-        Me.ShiteibasyoCheck()
         ' By this point compareRow has been retaken from the settled screen, so the next page
         ' change compares against what the user actually saw.
         Return True

@@ -259,11 +259,11 @@ Partial Public Class Svc420107H02P01V01_5
 
         '★コンビニ
         SetConveniEnabled()
+
+        Call ShiteibasyoCheck()
         ' Taken after every setter above has run, so the next page change flags only edits made by
         ' the user, not values written during this load.
         Call Me.GetData(compareRow, OverLapStatus.SYOSEI)
-
-        Call ShiteibasyoCheck()
 
         Return True
     End Function
