@@ -72,14 +72,8 @@ Public Class LauncherTests
         Directory.CreateDirectory(folder)
         File.WriteAllText(Path.Combine(folder, "trace"), String.Empty)
         Dim output As New StringBuilder
-        Dim info As New ProcessStartInfo("mono", """" & GetType(MainForm).Assembly.Location & """ 1,07") With {
-            .UseShellExecute = False, .WorkingDirectory = folder, .RedirectStandardOutput = True, .RedirectStandardError = True}
         Dim trace As String = String.Empty
-        Using app As Process = Process.Start(info)
-            AddHandler app.OutputDataReceived, Sub(s, e) Note(output, e.Data)
-            AddHandler app.ErrorDataReceived, Sub(s, e) Note(output, e.Data)
-            app.BeginOutputReadLine()
-            app.BeginErrorReadLine()
+        Using app As Process = StartProgram(" 1,07", folder, output)
             Try
                 Dim deadline As Date = Date.Now.AddSeconds(90)
                 Do While Not trace.Contains("Frm420107H02P01V01_7.InitializeForm") AndAlso Date.Now < deadline AndAlso Not app.HasExited
@@ -105,13 +99,7 @@ Public Class LauncherTests
     <Fact>
     Public Sub CommandLine_WithoutAnArgument_EndsWithNoScreen()
         Dim output As New StringBuilder
-        Dim info As New ProcessStartInfo("mono", """" & GetType(MainForm).Assembly.Location & """") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
-        Using app As Process = Process.Start(info)
-            AddHandler app.OutputDataReceived, Sub(s, e) Note(output, e.Data)
-            AddHandler app.ErrorDataReceived, Sub(s, e) Note(output, e.Data)
-            app.BeginOutputReadLine()
-            app.BeginErrorReadLine()
+        Using app As Process = StartProgram(String.Empty, Path.GetTempPath(), output)
             Dim ended As Boolean = app.WaitForExit(90000)
             If Not ended Then app.Kill()
             app.WaitForExit()
@@ -119,6 +107,18 @@ Public Class LauncherTests
         End Using
         Assert.DoesNotContain("Exception", output.ToString())
     End Sub
+
+    ''' <summary>Starts the program under Mono with the given arguments; what it writes is collected in output.</summary>
+    Private Shared Function StartProgram(ByVal arguments As String, ByVal folder As String, ByVal output As StringBuilder) As Process
+        Dim info As New ProcessStartInfo("mono", """" & GetType(MainForm).Assembly.Location & """" & arguments) With {
+            .UseShellExecute = False, .WorkingDirectory = folder, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Dim app As Process = Process.Start(info)
+        AddHandler app.OutputDataReceived, Sub(s, e) Note(output, e.Data)
+        AddHandler app.ErrorDataReceived, Sub(s, e) Note(output, e.Data)
+        app.BeginOutputReadLine()
+        app.BeginErrorReadLine()
+        Return app
+    End Function
 
     Private Shared Sub Note(ByVal output As StringBuilder, ByVal line As String)
         SyncLock output
